@@ -55,8 +55,6 @@ Partial Public Class Form1
 
     Dim MKCSIZE As Integer
 
-    Private Const SWP_NOACTIVATE As Integer = &H10
-
 
     ''' <summary>
     ''' Applies the SLSCALEQ preset (1 to 4 fixed, 5 automatic), recalculates, then redraws the
@@ -690,6 +688,7 @@ Partial Public Class Form1
                     CYMCOUNT = 20
                 End If
                 CYCOUNT1(CYMCOUNT) = CYCOUNT1(CYMCOUNT) + 1
+                YAKMARK()
 
                 CDCHECK()
 

@@ -217,5 +217,150 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Tallies the code in HTC, recorded at DPOS: "I"/"O" medal in/out, "B"/"b", "R"/"r", "C"/"c"
+    ''' bonus start/end. "S", "E", "P" and "p" are not tallied.
+    ''' </summary>
+    Public Sub DSHUKEI()
+        If REALTS = 1 Then SKDFLG = 1
+        ' Room is kept for the closing codes that SKSTOP appends.
+        If DPOS >= UBound(SKDATA) - 1000 Then LIMFLG = 1
+        DSPM = HTC
+        ' Any code other than a medal out ends the payout under way.
+        If CYMCOUNT <> 0 And HTC <> "O" Then TM7SUB()
+        Dim BONUS As Boolean = (BNFLG = 1 Or RNFLG = 1 Or CNFLG = 1)
+        Select Case HTC
+            Case "I"
+                INCOUNT = INCOUNT + 1
+                If BNFLG = 0 And RNFLG = 0 And (CNFLG = 0 Or MDCOUNT() = 0) Then HGTCOUNT = HGTCOUNT + 1
+                If BONUS Then
+                    BSCOUNTIN = BSCOUNTIN + 1
+                    NGTCOUNT = NGTCOUNT - 1
+                Else
+                    IN3C = IN3C + 1
+                    If IN3C = 3 Then
+                        IN3C = 0
+                        GNCOUNT = GNCOUNT + 1
+                        TGCOUNT = TGCOUNT + 1
+                        PICCOUNT = PICCOUNT - 1
+                        If NCDCOUNT <> 0 Then
+                            NCDCOUNT = NCDCOUNT - 1
+                            If NCDCOUNT = 0 Then CDCLEAR()
+                        End If
+                        If HOKUTO = 1 And RENCSU > 0 And GNCOUNT > RENCHAN Then BONUSDISP(4)
+                    End If
+                End If
+            Case "O"
+                OUTCOUNT = OUTCOUNT + 1
+                If BONUS Then
+                    BSCOUNTOUT = BSCOUNTOUT + 1
+                    NGTCOUNT = NGTCOUNT + 1
+                Else
+                    CYMCOUNT = CYMCOUNT + 1
+                    ' Timer7 ends the payout when no more medals follow.
+                    If REALTS = 1 Then
+                        Timer7.Enabled = False
+                        Timer7.Interval = 500
+                        Timer7.Enabled = True
+                    End If
+                End If
+            Case "B"
+                BCOUNT = BCOUNT + 1
+                BNFLG = 1
+                If HOKUTO = 1 And RENCSU = 0 Then BONUSDISP(3)
+                BNSTART(1)
+                Timer2.Enabled = True
+            Case "b"
+                ' The row keeps the bonus's final net gain.
+                SUDISP()
+                BNFLG = 0
+                Timer2.Enabled = False
+                TextBox1.BackColor = Color.Black
+                TextBox1.ForeColor = Color.Red
+                BNEND(16)
+            Case "R"
+                If SINDISABLE = 0 And RNFLG = 0 Then
+                    RCOUNT = RCOUNT + 1
+                    RNFLG = 1
+                    SLRPT(RCOUNT) = RCOUNT + MDCOUNT()
+                    BNSTART(2)
+                    Timer3.Enabled = True
+                End If
+            Case "r"
+                If SINDISABLE = 0 Then
+                    SUDISP()
+                    RNFLG = 0
+                    Timer3.Enabled = False
+                    TextBox2.BackColor = Color.Black
+                    TextBox2.ForeColor = Color.DeepSkyBlue
+                    BNEND(17)
+                End If
+            Case "C"
+                If CTENABLE = 1 And HOKUTO = 0 Then
+                    CCOUNT = CCOUNT + 1
+                    CNFLG = 1
+                    SLMPT(CCOUNT) = RCOUNT + MDCOUNT()
+                    BNSTART(3)
+                    Timer4.Enabled = True
+                End If
+            Case "c"
+                If CTENABLE = 1 And HOKUTO = 0 Then
+                    CNFLG = 0
+                    Timer4.Enabled = False
+                    TextBox3.BackColor = Color.Black
+                    TextBox3.ForeColor = Color.Yellow
+                End If
+        End Select
+        If HTC = "I" Or HTC = "O" Then
+            NKIN = (OUTCOUNT - INCOUNT) * 100 / KOKAN
+            If INCOUNT <> 0 Then EERITU = OUTCOUNT / INCOUNT * 10000 * 5 / KOKAN
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Starts a bonus row of type MD (1 BIG, 2 REG, 3 CT) with the games played since the last
+    ''' BIG or REG; a CT does not restart that count.
+    ''' </summary>
+    Private Sub BNSTART(ByVal MD As Integer)
+        NGTCOUNT = 0
+        BNS(BNPOS) = MD
+        BNC(BNPOS) = GNCOUNT
+        BNPOS = BNPOS + 1
+        BONUSDISP(MD)
+        If MD <> 3 Then
+            GNCOUNT = 0
+            IN3C = 0
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The end of a BIG (16) or REG (17) counts as that YAKSET index, for the countdown and the
+    ''' chart mark.
+    ''' </summary>
+    Private Sub BNEND(ByVal X As Integer)
+        CYMCOUNT = X
+        CYCOUNT1(X) = CYCOUNT1(X) + 1
+        CDCHECK()
+        YAKMARK()
+        CYMCOUNT = 0
+    End Sub
+
+    ''' <summary>
+    ''' Records the payout in CYMCOUNT for the chart marks, at the games LINEMAKE counts outside
+    ''' BIG and REG.
+    ''' </summary>
+    Public Sub YAKMARK()
+        YAKC = YAKC + 1
+        YAKS(YAKC) = CYMCOUNT
+        YAKG(YAKC) = Int(HGTCOUNT / 3)
+    End Sub
+
+    ''' <summary>
+    ''' CT starts that LINEMAKE shades as REG (MD mode: CheckBox8 and CheckBox4).
+    ''' </summary>
+    Private Function MDCOUNT() As Integer
+        If CheckBox8.Checked = True And CheckBox4.Checked = True Then Return CCOUNT
+        Return 0
+    End Function
 
 End Class

@@ -14,9 +14,6 @@ Partial Public Class Form1
 	Dim BNC() As Integer
 	Dim BNPOS As Integer
 
-	'SetWindowPos-DUMMY-SWP_NOACTIVATE
-	Private Const SWP_NOACTIVATE As Integer = &H10
-
 	Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
 
 

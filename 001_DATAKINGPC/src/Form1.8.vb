@@ -247,9 +247,9 @@ Partial Public Class Form1
         Dim SB As Single
         ' Busy-waits just over one second on the UI thread so the status text stays readable.
         ' Timer counts seconds as a Single.
-        SB = Timer
+        SB = Microsoft.VisualBasic.Timer
         Do
-        Loop Until Timer - SB > 1
+        Loop Until Microsoft.VisualBasic.Timer - SB > 1
 
         ' Keeps the success path from running into the error handler below.
         Exit Sub
@@ -385,9 +385,9 @@ Partial Public Class Form1
         StatusBar1.Panels(1).Text = "設定を保存しました。"
 
         Dim SB As Single
-        SB = Timer
+        SB = Microsoft.VisualBasic.Timer
         Do
-        Loop Until Timer - SB > 1
+        Loop Until Microsoft.VisualBasic.Timer - SB > 1
     End Sub
 
 

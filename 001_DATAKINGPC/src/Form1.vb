@@ -23,6 +23,21 @@ Partial Public Class Form1
     Dim ITMAX As Integer
     Dim KOKAN As Single
     Dim PNMODES As Integer
+    Dim DMDC As Integer '//データモニター受信数
+    Dim SLX1, SLY1 As Integer
+    Dim SLBBGFLG, SLRBGFLG, SLBGC, SLRGC As Integer
+    Dim GIN, GIN2, GIN3, GOUT, GXCP As Integer
+    Dim NLMODE, MKMAX As Integer
+    Dim RGYGRID, RGYSTART, RGXGRID As Integer
+    Dim LNPX(), LNPY(), SLPB(), SLPK() As Integer
+    Dim GDTH As String
+    Dim DATAREAD As System.Threading.Thread
+    Dim m_ModemPort As Integer
+    Dim m_CommPort As New Rs232()
+    Dim CTHPOS, BNCOUNT, NSETI, BMARK, BIGENABLE, REGENABLE As Integer
+    Dim HGTCOUNT As Integer '//平常時（BIG・REG外）のメダル投入数
+    Dim SINCHECKG, CT3CHECKG, CTBIG, BRESET, RRESET, CRESET As Integer
+    Dim BSFLG1, BSFLG2, MAXLOW As Integer
 
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
@@ -225,6 +240,11 @@ Partial Public Class Form1
 #Region "全画面表示の為の宣言＆ルーチン"
     Private Const SWP_NOACTIVATE As Integer = 16
     Private intHookProcHandle As Integer
+    Private Declare Function SetWindowsHookEx Lib "user32" Alias "SetWindowsHookExA" (ByVal idHook As Integer, ByVal lpfn As tagCBTProc, ByVal hmod As IntPtr, ByVal dwThreadId As Integer) As Integer
+    Private Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Integer) As Integer
+    Private Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As IntPtr, ByVal nIndex As Integer) As IntPtr
+    Private Declare Function GetCurrentThreadId Lib "kernel32" () As Integer
+    Private Declare Function SetWindowPos Lib "user32" (ByVal hwnd As IntPtr, ByVal hWndInsertAfter As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     ''' <summary>
     ''' Code 5 is HCBT_ACTIVATE, so only the window being activated, the message box, is moved.
     ''' Flags &amp;H1 and &amp;H4 keep its size and Z order. The hook removes itself after the first
@@ -418,9 +438,9 @@ Partial Public Class Form1
         Dim TMST As Single
         ' Waits about two seconds with Panel3 in front. No window messages are handled during the
         ' wait.
-        TMST = Timer
+        TMST = Microsoft.VisualBasic.Timer
 LOOPX:
-        If Timer - TMST > 2 Then GoTo OUTLOOPX
+        If Microsoft.VisualBasic.Timer - TMST > 2 Then GoTo OUTLOOPX
         GoTo LOOPX
 OUTLOOPX:
         ITMAX = 40
