@@ -11,7 +11,7 @@ Module Runner
             If Not t.Name.EndsWith("Tests") Then Continue For
             For Each m As MethodInfo In t.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
                 Dim name As String = t.Name & "." & m.Name
-                If args.Length > 0 AndAlso Not name.Contains(args(0)) Then Continue For
+                If m.GetParameters().Length > 0 OrElse (args.Length > 0 AndAlso Not name.Contains(args(0))) Then Continue For
                 Try
                     m.Invoke(Activator.CreateInstance(t), Nothing)
                     passed += 1

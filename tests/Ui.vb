@@ -57,7 +57,7 @@ Module Ui
 
     ''' <summary>
     ''' Queues answers for the next modal dialogs, in order: a DialogResult for a message box or
-    ''' the print dialog, a file path for a file dialog.
+    ''' the print dialog, a file path for a file dialog, an Action(Of Form) for the program's own.
     ''' </summary>
     Sub Answer(ByVal ParamArray a() As Object)
         For Each x In a
@@ -70,11 +70,17 @@ Module Ui
         For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not d.Modal OrElse Answers.Count = 0 Then Continue For
             Dim a = Answers.Dequeue()
-            If TypeOf a Is String Then
+            If TypeOf a Is Action(Of Form) Then
+                ' One of the program's own dialogs: the test works it.
+                CType(a, Action(Of Form))(d)
+            ElseIf TypeOf a Is String Then
                 ' A file dialog: its file name box takes the path, then its accept button.
                 Dim box = Controls(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                 box.Text = a
                 CType(d.AcceptButton, Button).PerformClick()
+            ElseIf d.GetType().Name = "DialogForm" Then
+                ' The print dialog: its OK applies the chosen printer.
+                If a = DialogResult.OK Then CType(d.AcceptButton, Button).PerformClick() Else d.DialogResult = a
             Else
                 Said.Add(Peek(d, "msgbox_text"))
                 d.DialogResult = a
