@@ -153,4 +153,19 @@ Public Class TallyTests
         Check.Equal("1 2 2", Peek(f, "SLMPT")(1) & " " & Peek(f, "SLRPT")(1) & " " & Peek(f, "SLRGC"))
         Check.Equal("MD  1", f.ListView1.Items(1).SubItems(2).Text)
     End Sub
+
+    Public Sub RecalculationRedrawsTheChartItsButtonDrew()
+        Dim f = Behind()
+        Click(f.Button3)
+        Replay(f, SESSION)
+        ' Button3's chart is the magenta histogram of all bonuses (DISPG6), not DISPG4's red one.
+        Dim bm As Bitmap = f.PictureBox1.Image
+        Dim colours As New HashSet(Of Integer)
+        For x = 0 To bm.Width - 1
+            For y = 0 To bm.Height - 1
+                colours.Add(bm.GetPixel(x, y).ToArgb())
+            Next
+        Next
+        Check.Equal("True False", colours.Contains(Color.FromArgb(240, 0, 240).ToArgb()) & " " & colours.Contains(Color.FromArgb(240, 0, 0).ToArgb()))
+    End Sub
 End Class

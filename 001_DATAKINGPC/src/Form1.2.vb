@@ -52,6 +52,7 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "SLSCALEQ", SLSCALEQ)
 			SaveSetting("DTKING", "SETC", "SLBLINE", SLBLINE)
 			SaveSetting("DTKING", "SETC", "SLRLINE", SLRLINE)
+			SaveSetting("DTKING", "SETC", "SLBNSET", SLBNSET)
 			SaveSetting("DTKING", "SETC", "PNMODES", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE", MKSIZE)
 		ElseIf KIDOSU = 1 Then
@@ -60,11 +61,12 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX2", Me.Width())
 			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY2", Me.Height())
 			SaveSetting("DTKING", "COMM", "SYSCOM2", SYSCOM)
-			SaveSetting("DTKING", "FILE", "DIRECTORY1", RDIRECTORY)
+			SaveSetting("DTKING", "FILE", "DIRECTORY2", RDIRECTORY)
 
 			SaveSetting("DTKING", "SETC", "SLSCALEQ2", SLSCALEQ)
 			SaveSetting("DTKING", "SETC", "SLBLINE2", SLBLINE)
 			SaveSetting("DTKING", "SETC", "SLRLINE2", SLRLINE)
+			SaveSetting("DTKING", "SETC", "SLBNSET2", SLBNSET)
 			SaveSetting("DTKING", "SETC", "PNMODES2", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE2", MKSIZE)
 		ElseIf KIDOSU = 2 Then
@@ -78,6 +80,7 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "SLSCALEQ3", SLSCALEQ)
 			SaveSetting("DTKING", "SETC", "SLBLINE3", SLBLINE)
 			SaveSetting("DTKING", "SETC", "SLRLINE3", SLRLINE)
+			SaveSetting("DTKING", "SETC", "SLBNSET3", SLBNSET)
 			SaveSetting("DTKING", "SETC", "PNMODES3", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE3", MKSIZE)
 		ElseIf KIDOSU = 3 Then
@@ -91,6 +94,7 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "SLSCALEQ4", SLSCALEQ)
 			SaveSetting("DTKING", "SETC", "SLBLINE4", SLBLINE)
 			SaveSetting("DTKING", "SETC", "SLRLINE4", SLRLINE)
+			SaveSetting("DTKING", "SETC", "SLBNSET4", SLBNSET)
 			SaveSetting("DTKING", "SETC", "PNMODES4", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE4", MKSIZE)
 		End If

@@ -202,12 +202,12 @@ Partial Public Class Form1
                     DISPG3()
 
                 Case 4
-                    DISPG4()
+                    DISPG6()
                 Case 5
-                    DISPG5()
+                    DISPG4()
 
                 Case 6
-                    DISPG6()
+                    DISPG5()
 
                 Case 7
                     DISPG7()

@@ -345,11 +345,11 @@ Partial Public Class Form1
             Case 3
                 DISPG3()
             Case 4
-                DISPG4()
-            Case 5
-                DISPG5()
-            Case 6
                 DISPG6()
+            Case 5
+                DISPG4()
+            Case 6
+                DISPG5()
             Case 7
                 DISPG7()
         End Select

@@ -472,6 +472,7 @@ OUTLOOPX:
             MenuItem8.Enabled = False
             MenuItem10.Enabled = False
             MenuItem12.Enabled = False
+            MenuItem19.Enabled = False
             Panel5.BringToFront()
             Me.Refresh()
             Me.Show()

@@ -144,12 +144,14 @@ Public Class Form2
         SETLBL(X).Text = M
     End Sub
 
+    ' The slump chart of the owner redraws with or without that entry's marks.
     Private Sub MRKCHK_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If sender.Checked Then
             YAKSET2(sender.Tag) = 1
         Else
             YAKSET2(sender.Tag) = 0
         End If
+        If Owner IsNot Nothing Then CType(Owner, Form1).DISPGALL()
     End Sub
 
     Private Sub SETBTN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
