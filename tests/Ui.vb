@@ -129,6 +129,7 @@ Module Ui
             d.Dispose()
         Next
         Made.Clear()
+        F2OPEN = 0
         Answers.Clear()
         Said.Clear()
     End Sub

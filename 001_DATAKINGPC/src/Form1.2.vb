@@ -165,7 +165,6 @@ Partial Public Class Form1
 			Timer1.Enabled = False
 			Button6.Text = "集計開始(&S)"
 			Button6.BackColor = Color.Blue
-			SKFLG = 0
 			StatusBar1.Panels(1).Text = "カウント停止しました。"
 			StatusBar1.Panels(3).Text = ""
 
@@ -175,7 +174,9 @@ Partial Public Class Form1
 			MenuItem10.Enabled = True
 			MenuItem19.Enabled = True
 			TextBox11.ReadOnly = False
+			' SKSTOP's last pass of TM1SUB reads only while SKFLG is still 1.
 			Call SKSTOP()
+			SKFLG = 0
 		Else
 			'LIMITCHECK
 			If LIMFLG = 1 Then
