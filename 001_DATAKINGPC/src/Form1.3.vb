@@ -349,7 +349,7 @@ Partial Public Class Form1
     ''' Records the payout in CYMCOUNT for the chart marks, at the games LINEMAKE counts outside
     ''' BIG and REG.
     ''' </summary>
-    Public Sub YAKMARK()
+    Private Sub YAKMARK()
         YAKC = YAKC + 1
         YAKS(YAKC) = CYMCOUNT
         YAKG(YAKC) = Int(HGTCOUNT / 3)
