@@ -40,7 +40,7 @@ Public Class WindowTests
                         End Sub)
     End Sub
 
-    Public Sub SetButtonOpensForm5ForItsRowAndItsSettingsDriveTheCountdown()
+    Public Sub SetButtonOpensForm5ForItsRowAndStoresItsSettings()
         Dim f = Behind()
         WithWinTally(f, Sub(w)
                             Dim shown = ""
@@ -56,14 +56,7 @@ Public Class WindowTests
                             Click(Peek(w, "SETBTN")(4))
                             Check.Equal(" 4枚払出時の 3 1 1 3G 音 停", shown & " " & YAKSET3(4) & " " & YAKSET4(4) & " " & YAKSET5(4) & " " & Peek(w, "SETLBL")(4).Text)
                         End Sub)
-        ' A live payout of 4: a countdown of 3 games, the alarm, and auto-play stop, then release.
-        StartDevice("")
-        Dim log = Environment.GetEnvironmentVariable("DK_STUB_LOG")
-        File.Delete(log)
-        TallyTests.Live(f, "IIIOOOOI")
-        Check.Equal("3 3G True", Peek(f, "NCDCOUNT") & " " & f.Label30.Text & " " & File.ReadAllText(log).Contains("ALARM.WAV"))
-        Pump(5, Function() File.Exists("device.log") AndAlso File.ReadAllText("device.log").Contains("received z"))
-        Check.Equal(True, File.ReadAllText("device.log").Contains("received Z" & vbLf & "device: received z"))
+        ' What CDCHECK does with these settings: TallyTests and SerialTests.
     End Sub
 
     Public Sub MarkBoxSetsTheChartMarkAndTheSlumpChartDrawsIt()
