@@ -32,10 +32,6 @@ Public Class SerialTests
         Return GetSetting("DTKING", "WINDOWPOSITION", "BODER", "")
     End Function
 
-    Shared Function Menus(ByVal f As Form1) As String
-        Return f.MenuItem1.Enabled & " " & f.MenuItem4.Enabled & " " & f.MenuItem8.Enabled & " " & f.MenuItem10.Enabled
-    End Function
-
     ''' <summary>Panel4 as Form1_Load leaves it when the hardware has not been recognised yet.</summary>
     Shared Function BeforeRecognition() As Form1
         SaveSetting("DTKING", "WINDOWPOSITION", "BODER", "")
@@ -52,7 +48,7 @@ Public Class SerialTests
         Click(f.Button11)
         Check.Equal("1122", Boder())
         Check.Equal(False, f.Button11.Visible)
-        Check.Equal("True True True True", Menus(f))
+        Check.Equal("True True True True", UiTests.Menus(f))
         Check.Equal("Panel1", InFront(f))
         Check.Equal("V", Received())
     End Sub
@@ -64,7 +60,7 @@ Public Class SerialTests
         Check.Equal("データキング-PCの接続が確認できません。", f.Label19.Text)
         Check.Equal(True, f.Button11.Visible)
         Check.Equal("", Boder())
-        Check.Equal("False False False False", Menus(f))
+        Check.Equal("False False False False", UiTests.Menus(f))
         Check.Equal("Panel4", InFront(f))
         ' Counting does not start either.
         f.Panel1.BringToFront()
