@@ -33,6 +33,27 @@ Public Class UiTests
         Check.Equal("37 41 700 520", g.Left & " " & g.Top & " " & g.Width & " " & g.Height)
     End Sub
 
+    ''' <summary>
+    ''' Issue 9: copies started with start.sh, each from its own directory, see each other; the
+    ''' second one is titled "(2)".
+    ''' </summary>
+    Public Sub SecondCopyStartedWithStartShIsTitledTwo()
+        Dim titles = Function() Process.Start(New ProcessStartInfo("xwininfo", "-root -children") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Try
+            For Each n In {"copy1", "copy2"}
+                Directory.CreateDirectory(n)
+                Process.Start(New ProcessStartInfo(Environment.GetEnvironmentVariable("DK_REPO") & "/start.sh") With {.WorkingDirectory = n, .UseShellExecute = False})
+                Pump(20, Function() Process.GetProcessesByName("DATAKINGPC").Length = If(n = "copy1", 1, 2))
+            Next
+            Pump(20, Function() titles().Contains("(2)"""))
+            Check.Equal(True, titles().Contains("(2)"""))
+        Finally
+            For Each p In Process.GetProcessesByName("DATAKINGPC")
+                p.Kill()
+            Next
+        End Try
+    End Sub
+
     Public Sub ConditionsPanelHoldsTheMenusUntilOkRecounts()
         Dim f = Behind()
         f.MenuItem4.PerformClick()
