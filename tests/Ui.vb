@@ -11,7 +11,7 @@ Module Ui
     ''' <summary>Texts of the message boxes answered so far.</summary>
     Public Said As New List(Of String)
     Private ReadOnly Answers As New Queue(Of Object)
-    Private WithEvents Watch As New Timer With {.Interval = 50}
+    Private WithEvents Watch As New Timer With {.Interval = 10}
     Private Device As Process
     Private ReadOnly Made As New List(Of Form)
 

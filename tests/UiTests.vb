@@ -54,6 +54,25 @@ Public Class UiTests
         End Try
     End Sub
 
+    Public Sub FifthCopyIsRefusedAndNotShown()
+        ' Four other copies of the counter, each under a copy of the runtime named as this process
+        ' is named, so that Form1_Load counts them as copies.
+        Dim f As New Form1()
+        Dim runtime = Process.GetCurrentProcess().ProcessName
+        File.Copy(Process.GetCurrentProcess().MainModule.FileName, runtime, True)
+        Dim others = Enumerable.Range(1, 4).Select(Function(i) Process.Start(New ProcessStartInfo(Here(runtime), AppDomain.CurrentDomain.BaseDirectory & "DATAKINGPC.exe") With {.UseShellExecute = False})).ToList()
+        Try
+            Answer(DialogResult.OK)
+            Run(f, "Form1_Load", f, EventArgs.Empty)
+            Check.Equal("このアプリケーションを４つ以上起動するとこはできません。 False", String.Join("|", Said) & " " & f.Visible)
+        Finally
+            For Each p In others
+                p.Kill()
+                p.WaitForExit()
+            Next
+        End Try
+    End Sub
+
     Public Sub ConditionsPanelHoldsTheMenusUntilOkRecounts()
         Dim f = Behind()
         f.MenuItem4.PerformClick()
@@ -136,6 +155,10 @@ Public Class UiTests
             Check.Equal(b.Name, String.Join(" ", buttons.Where(Function(x) x.BackColor = Color.White).Select(Function(x) x.Name)))
             Check.Equal(6, buttons.Count(Function(x) x.BackColor = Color.Silver))
         Next
+        ' A CT left out of the bonus bars does not shift their colours: the BIG's bar is red.
+        Replay(f, "SIIICIIIcIIIBIIIbIIIRIIIrE")
+        Click(f.Button9)
+        Check.Equal(Color.FromArgb(240, 0, 0).ToArgb(), CType(f.PictureBox1.Image, Bitmap).GetPixel(100, 154).ToArgb())
     End Sub
 
     Public Sub SavedSessionOpensWithTheSameCountsRowsAndName()
@@ -146,8 +169,11 @@ Public Class UiTests
         Answer(Here("session1.DKD"))
         f.MenuItem3.PerformClick()
         Dim g = Behind()
+        g.CheckBox7.Checked = True
         Answer(Here("session1.DKD"))
         g.MenuItem2.PerformClick()
+        ' A flag saved off clears the box.
+        Check.Equal(False, g.CheckBox7.Checked)
         For Each name In {"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox5", "TextBox6", "TextBox7", "TextBox12", "TextBox11", "TextBox14"}
             Check.Equal(name & " " & f.Controls.Find(name, True)(0).Text, name & " " & g.Controls.Find(name, True)(0).Text)
         Next
@@ -180,22 +206,38 @@ Public Class UiTests
         f.MenuItem33.PerformClick()
         Dim g = Behind()
         Check.Equal("False 0", g.CheckBox7.Checked & " " & YAKSET3(5))
+        g.CheckBox1.Checked = True
         Answer(Here("settings1.DKD"))
         g.MenuItem32.PerformClick()
-        Check.Equal("True 1 50 50", g.CheckBox7.Checked & " " & IN3MODE & " " & g.ComboBox7.Text & " " & Peek(g, "RENCHAN"))
+        Check.Equal("True 1 50 50 False 0", g.CheckBox7.Checked & " " & IN3MODE & " " & g.ComboBox7.Text & " " & Peek(g, "RENCHAN") & " " & g.CheckBox1.Checked & " " & Peek(g, "SINDISABLE"))
         Check.Equal("7 1 120 1 1", YAKSET1(5) & " " & YAKSET2(5) & " " & YAKSET3(5) & " " & YAKSET4(5) & " " & YAKSET5(5))
     End Sub
 
     Public Sub BonusHistoryCsvHasTheHeaderAndOneLinePerRowOldestFirst()
         Dim f = Behind()
-        Replay(f, TallyTests.SESSION)
+        TallyTests.Live(f, TallyTests.SESSION)
         Answer(Here("history1.CSV"))
+        Dim cpu = Process.GetCurrentProcess().TotalProcessorTime
         f.MenuItem17.PerformClick()
+        ' The second's pause after it does not spin, and the tally itself is still unsaved.
+        Check.Equal("True 1", ((Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalSeconds < 0.5) & " " & Peek(f, "SKDFLG"))
         Dim lines = File.ReadAllLines(Here("history1.CSV"))
         Check.Equal("NO.,G,種別,獲得数,連,累計G数,COUNTER,出玉率,営業率,収支金額,BB確率,RB確率,CT･AT･MD確率,合成確率", lines(0))
         Dim shown = Rows(f).Split("|"c)
         Check.Equal(shown(1) & "|" & shown(0), lines(1) & "|" & lines(2))
         Check.Equal(3, lines.Length)
+    End Sub
+
+    Public Sub CancelledFileDialogsChangeNothing()
+        Dim f = Behind()
+        TallyTests.Live(f, "IIIOOI")
+        For Each m In {f.MenuItem3, f.MenuItem2, f.MenuItem32, f.MenuItem33, f.MenuItem17}
+            ' Opening a session asks first whether to discard the tally.
+            If m Is f.MenuItem2 Then Answer(DialogResult.OK)
+            Answer(DialogResult.Cancel)
+            m.PerformClick()
+            Check.Equal(m.Text & " 1 ", m.Text & " " & Peek(f, "SKDFLG") & " " & f.StatusBar1.Panels(1).Text)
+        Next
     End Sub
 
     Public Sub PrintGoesToThePdfPrinterAtScaleOne()

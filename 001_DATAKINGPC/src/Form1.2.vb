@@ -1,4 +1,4 @@
-Option Strict Off
+﻿Option Strict Off
 Option Explicit On 
 Imports System.ComponentModel
 Imports Microsoft.VisualBasic
@@ -215,8 +215,8 @@ Partial Public Class Form1
 				If mblnPortOpen = True Then
 					Call RS_CLOSE()
 					mblnPortOpen = False
-					Exit Sub
 				End If
+				Exit Sub
 			End If
 			Timer1.Interval = 1000
 			Timer1.Enabled = True

@@ -129,7 +129,7 @@ Partial Public Class Form1
         ' This signal is independent of YAKSET3, so it is also sent when no count is set.
         If YAKSET5(X) <> 0 Then
             SENDDATA("Z")
-            Timer7.Interval = 500
+            Timer8.Interval = 500
             Timer8.Enabled = True
         End If
     End Sub

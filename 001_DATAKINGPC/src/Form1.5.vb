@@ -542,7 +542,7 @@ LMTOP:
                     If LNPC(Sx) = 0 Then
                         SLPC(Sx) = Int(GIN3 / 3)
                         LNPX(Sx) = Int(SLX2 / SLSCALEX + 0.999)
-                        LNPY(Sx) = Int(SLX2 / SLSCALEX + 0.999)
+                        LNPY(Sx) = Int(SLY2 / SLSCALEY + 0.999)
                         LNPC(Sx) = Int(GIN3 / 3)
                         LNPI(Sx) = GIN
                         LNPO(Sx) = GOUT
@@ -660,6 +660,7 @@ LMTOP:
         Dim GGG As Drawing.Graphics
 
         Dim wbc(1000) As Integer
+        Dim wbs(1000) As Integer
         PictureBox1.Image = New Bitmap(630 * SLSCALEX, 170 * SLSCALEY)
         GGG = Graphics.FromImage(PictureBox1.Image)
 
@@ -670,6 +671,7 @@ LMTOP:
             ' Entries with BNS = 3 are left out of the bar chart.
             If BNS(ks%) <> &H3S Then
                 wbc(bc1%) = BNC(ks%)
+                wbs(bc1%) = BNS(ks%)
                 If bcmax% < wbc(bc1%) Then bcmax% = wbc(bc1%)
                 bc1% = bc1% + &H1S
             End If
@@ -726,7 +728,7 @@ LMTOP:
 ab:
             wx2% = wx% + hc2
             wy% = Int(wbc(x%) / Sy!)
-            If BNS(x%) = &H1S Then
+            If wbs(x%) = &H1S Then
                 .FillRectangle(BR2, wx2% * SLSCALEX, (155 - wy%) * SLSCALEY, bw% * SLSCALEX, wy% * SLSCALEY)
             Else
                 .FillRectangle(BR3, wx2% * SLSCALEX, (155 - wy%) * SLSCALEY, bw% * SLSCALEX, wy% * SLSCALEY)

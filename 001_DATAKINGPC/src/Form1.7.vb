@@ -96,7 +96,7 @@ Partial Public Class Form1
             RDFNAME = OpenFileDialog1.FileName
             Do Until EOF(1) = True
                 Try
-                    Input(1, strx)
+                    strx = LineInput(1)
                 Catch
                     ' A read error jumps to L1, which reinitialises the data, so a partly loaded
                     ' file is not kept.
@@ -119,12 +119,13 @@ Partial Public Class Form1
                                 TextBox11.Text = SKNAME
                             Case "2"
                                 strx = Mid(strx, 3, 1)
-                                ' For the flag settings, only "1" changes the control or variable.
-                                ' Any other value leaves it as it was. "H" is the one setting that
-                                ' is set in both directions.
+                                ' For the flag settings, "1" checks the control (its handler sets
+                                ' the variable too) and any other value clears it.
                                 If strx = "1" Then
                                     CheckBox4.Checked = True
                                     CTENABLE = 1
+                                Else
+                                    CheckBox4.Checked = False
                                 End If
                             Case "3"
                                 strx = Mid(strx, 3, 1)
@@ -155,11 +156,15 @@ Partial Public Class Form1
                                 strx = Mid(strx, 3, 1)
                                 If strx = "1" Then
                                     CheckBox5.Checked = True
+                                Else
+                                    CheckBox5.Checked = False
                                 End If
                             Case "8"
                                 strx = Mid(strx, 3, 1)
                                 If strx = "1" Then
                                     CheckBox6.Checked = True
+                                Else
+                                    CheckBox6.Checked = False
                                 End If
                             Case "9"
                                 strx = Mid(strx, 3, Len(strx) - 2)
@@ -169,6 +174,8 @@ Partial Public Class Form1
                                 If strx = "1" Then
                                     CheckBox1.Checked = True
                                     SINDISABLE = 1
+                                Else
+                                    CheckBox1.Checked = False
                                 End If
                                 ' This runs for every "A" line, whether the flag is 1 or not.
                                 NSFORMC()
@@ -177,6 +184,8 @@ Partial Public Class Form1
                                 If strx = "1" Then
                                     CheckBox2.Checked = True
                                     BNSTCFLG = 1
+                                Else
+                                    CheckBox2.Checked = False
                                 End If
                             Case "C"
                                 strx = Mid(strx, 3, Len(strx) - 2)
@@ -196,12 +205,16 @@ Partial Public Class Form1
                                 If strx = "1" Then
                                     CheckBox3.Checked = True
                                     HOKUTO = 1
+                                Else
+                                    CheckBox3.Checked = False
                                 End If
                             Case "F"
                                 strx = Mid(strx, 3, 1)
                                 If strx = "1" Then
                                     CheckBox7.Checked = True
                                     IN3MODE = 1
+                                Else
+                                    CheckBox7.Checked = False
                                 End If
                             Case "G"
                                 strx = Mid(strx, 3, Len(strx) - 2)
@@ -210,6 +223,8 @@ Partial Public Class Form1
                                 ' (0..300), 9 YAKSET4 (0/1), 10 YAKSET5 (0/1). A field outside its
                                 ' range leaves the previous value in place.
                                 num = Val(Mid(strx, 1, 2))
+                                ' A row outside the arrays is skipped.
+                                If num < 0 Or num > UBound(YAKSET1) Then Exit Select
                                 Dim num2 As Integer = Val(Mid(strx, 3, 2))
                                 If (num2 >= 0) And (num2 <= 18) Then
                                     YAKSET1(num) = num2
@@ -292,15 +307,17 @@ Partial Public Class Form1
                 Call FM2.YAKSWDISPALL()
             End If
 
+            StatusBar1.Panels(1).Text = "集計ファイルを読み込みしました。"
+            SKDFLG = 0
+            Dim start As Single
+            ' Microsoft.VisualBasic.Timer counts seconds since midnight; Abs ends the wait when it
+            ' wraps at midnight. This loop holds the UI thread, asleep, for about one second after
+            ' the status text is set.
+            start = Microsoft.VisualBasic.Timer
+            Do While Math.Abs(Microsoft.VisualBasic.Timer - start) <= 1
+                System.Threading.Thread.Sleep(10)
+            Loop
         End If
-        StatusBar1.Panels(1).Text = "集計ファイルを読み込みしました。"
-        SKDFLG = 0
-        Dim start As Single
-        ' Microsoft.VisualBasic.Timer counts seconds since midnight. This loop holds the UI thread
-        ' for about one second after the status text is set.
-        start = Microsoft.VisualBasic.Timer
-        Do While Microsoft.VisualBasic.Timer - start <= 1
-        Loop
         Exit Sub
 L1:
         FileClose(1)
@@ -466,13 +483,14 @@ L1:
             Else
                 RDIRECTORY = "C:\"
             End If
+            SKDFLG = 0
+            StatusBar1.Panels(1).Text = "集計ファイルを保存しました。"
+            Dim start As Single
+            start = Microsoft.VisualBasic.Timer
+            Do While Math.Abs(Microsoft.VisualBasic.Timer - start) <= 1
+                System.Threading.Thread.Sleep(10)
+            Loop
         End If
-        SKDFLG = 0
-        StatusBar1.Panels(1).Text = "集計ファイルを保存しました。"
-        Dim start As Single
-        start = Microsoft.VisualBasic.Timer
-        Do While Microsoft.VisualBasic.Timer - start <= 1
-        Loop
         Exit Sub
 L1:
         FileClose(1)
@@ -579,13 +597,13 @@ L1:
             Else
                 RDIRECTORY = "C:\"
             End If
+            StatusBar1.Panels(1).Text = "BONUS履歴データをファイルに保存しました。"
+            Dim start As Single
+            start = Microsoft.VisualBasic.Timer
+            Do While Math.Abs(Microsoft.VisualBasic.Timer - start) <= 1
+                System.Threading.Thread.Sleep(10)
+            Loop
         End If
-        SKDFLG = 0
-        StatusBar1.Panels(1).Text = "BONUS履歴データをファイルに保存しました。"
-        Dim start As Single
-        start = Microsoft.VisualBasic.Timer
-        Do While Microsoft.VisualBasic.Timer - start <= 1
-        Loop
         Exit Sub
 L1:
         FileClose(1)

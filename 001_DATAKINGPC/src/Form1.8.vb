@@ -33,7 +33,7 @@ Partial Public Class Form1
 
             While Not EOF(1)
                 Try
-                    Input(1, M)
+                    M = LineInput(1)
                 Catch ex As Exception
                     ' A read failure also goes to the error path, after some settings may already
                     ' be applied; DTINIT then runs.
@@ -59,10 +59,12 @@ Partial Public Class Form1
                                 If M = "1" Then
                                     ' Setting Checked raises CheckBox4_CheckedChanged when the
                                     ' state changes, which sets CTENABLE and calls SETGAMEN as
-                                    ' well. For these flags only "1" acts; any other value leaves
-                                    ' the box as it was.
+                                    ' well. For these flags "1" checks the box and any other value
+                                    ' clears it.
                                     CheckBox4.Checked = 1
                                     CTENABLE = 1
+                                Else
+                                    CheckBox4.Checked = False
                                 End If
                             Case "3"
                                 ' COM
@@ -101,13 +103,12 @@ Partial Public Class Form1
                                 ' 当選金
                                 M = Mid(M, 3, 1)
                                 ' CTNAME is not set here. It follows only from
-                                ' CheckBox5_CheckedChanged, which fires only if the box was
-                                ' unchecked before.
-                                If M = "1" Then CheckBox5.Checked = True
+                                ' CheckBox5_CheckedChanged, which fires only if the box changes.
+                                CheckBox5.Checked = (M = "1")
                             Case "8"
                                 ' 大当り表示
                                 M = Mid(M, 3, 1)
-                                If M = "1" Then CheckBox6.Checked = True
+                                CheckBox6.Checked = (M = "1")
                             Case "9"
                                 ' 出玉数
                                 M = Mid(M, 3, Len(M) - 2)
@@ -118,6 +119,8 @@ Partial Public Class Form1
                                 If M = "1" Then
                                     CheckBox1.Checked = True
                                     SINDISABLE = 1
+                                Else
+                                    CheckBox1.Checked = False
                                 End If
                                 ' NSFORMC runs for every A record, whether or not the box changed.
                                 Call NSFORMC()
@@ -127,6 +130,8 @@ Partial Public Class Form1
                                 If M = "1" Then
                                     CheckBox2.Checked = True
                                     BNSTCFLG = 1
+                                Else
+                                    CheckBox2.Checked = False
                                 End If
                             Case "C"
                                 ' 交換率
@@ -147,6 +152,8 @@ Partial Public Class Form1
                                 If M = "1" Then
                                     CheckBox3.Checked = True
                                     HOKUTO = 1
+                                Else
+                                    CheckBox3.Checked = False
                                 End If
                             Case "F"
                                 ' チェーンモード
@@ -154,6 +161,8 @@ Partial Public Class Form1
                                 If M = "1" Then
                                     CheckBox7.Checked = True
                                     IN3MODE = 1
+                                Else
+                                    CheckBox7.Checked = False
                                 End If
                             ' After the two-character key, columns 1-2 hold the prize number, 3-4
                             ' the lamp, 5 the play type, 6-8 the ball count, and 9 and 10 one flag
@@ -164,6 +173,8 @@ Partial Public Class Form1
                                 M = Mid(M, 3, Len(M) - 2)
                                 ' 役№
                                 KN1 = Val(Mid(M, 1, 2))
+                                ' A row outside the arrays is skipped.
+                                If KN1 < 0 Or KN1 > UBound(YAKSET1) Then Exit Select
                                 ' ランプ №
                                 KN2 = Val(Mid(M, 3, 2))
                                 ' Each field is stored only if it is in range: lamp 0 to 18, count
@@ -182,7 +193,7 @@ Partial Public Class Form1
                                 ' セグ点灯区分
                                 KN2 = Val(Mid(M, 10, 1))
                                 If (KN2 = 0 Or KN2 = 1) Then YAKSET5(KN1) = KN2
-                            ' Unlike the other flags, H sets CheckBox8 both ways, so a loaded "0"
+                            ' Like the other flags, H sets CheckBox8 both ways, so a loaded "0"
                             ' clears it.
                             Case "H"
                                 M = Mid(M, 3, 1)
@@ -238,18 +249,19 @@ Partial Public Class Form1
                 FM2.F2CDISPALL()
                 FM2.YAKSWDISPALL()
             End If
+
+            StatusBar1.Panels(1).Text = "設定を読み込みしました。"
+            ' SKDFLG of 0 means no unsaved tally changes, so MenuItem7 will reset without asking.
+            SKDFLG = 0
+
+            Dim SB As Single
+            ' Sleeps just over one second on the UI thread so the status text stays readable.
+            ' Timer counts seconds as a Single; Abs ends the wait when it wraps at midnight.
+            SB = Microsoft.VisualBasic.Timer
+            Do
+                System.Threading.Thread.Sleep(10)
+            Loop Until Math.Abs(Microsoft.VisualBasic.Timer - SB) > 1
         End If
-
-        StatusBar1.Panels(1).Text = "設定を読み込みしました。"
-        ' SKDFLG of 0 means no unsaved tally changes, so MenuItem7 will reset without asking.
-        SKDFLG = 0
-
-        Dim SB As Single
-        ' Busy-waits just over one second on the UI thread so the status text stays readable.
-        ' Timer counts seconds as a Single.
-        SB = Microsoft.VisualBasic.Timer
-        Do
-        Loop Until Microsoft.VisualBasic.Timer - SB > 1
 
         ' Keeps the success path from running into the error handler below.
         Exit Sub
@@ -379,15 +391,16 @@ Partial Public Class Form1
             Else
                 RDIRECTORY = "C:\"
             End If
+            SKDFLG = 0
+
+            StatusBar1.Panels(1).Text = "設定を保存しました。"
+
+            Dim SB As Single
+            SB = Microsoft.VisualBasic.Timer
+            Do
+                System.Threading.Thread.Sleep(10)
+            Loop Until Math.Abs(Microsoft.VisualBasic.Timer - SB) > 1
         End If
-        SKDFLG = 0
-
-        StatusBar1.Panels(1).Text = "設定を保存しました。"
-
-        Dim SB As Single
-        SB = Microsoft.VisualBasic.Timer
-        Do
-        Loop Until Microsoft.VisualBasic.Timer - SB > 1
     End Sub
 
 

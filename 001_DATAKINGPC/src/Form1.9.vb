@@ -386,18 +386,18 @@ Partial Public Class Form1
             If mblnPortOpen = True Then
                 RS_CLOSE()
                 mblnPortOpen = False
-
-                Panel1.BringToFront()
-                MenuItem1.Enabled = True
-                MenuItem4.Enabled = True
-                MenuItem8.Enabled = True
-                MenuItem10.Enabled = True
-                MenuItem19.Enabled = True
-                MenuItem20.Enabled = True
-                Refresh()
-
-                Exit Sub
             End If
+
+            Panel1.BringToFront()
+            MenuItem1.Enabled = True
+            MenuItem4.Enabled = True
+            MenuItem8.Enabled = True
+            MenuItem10.Enabled = True
+            MenuItem19.Enabled = True
+            MenuItem20.Enabled = True
+            Refresh()
+
+            Exit Sub
         End If
 
         'モニターリクエスト送信
@@ -771,18 +771,18 @@ Partial Public Class Form1
             If mblnPortOpen = True Then
                 RS_CLOSE()
                 mblnPortOpen = False
-
-                Panel1.BringToFront()
-                MenuItem1.Enabled = True
-                MenuItem4.Enabled = True
-                MenuItem8.Enabled = True
-                MenuItem10.Enabled = True
-                MenuItem19.Enabled = True
-                MenuItem20.Enabled = True
-                Refresh()
-
-                Exit Sub
             End If
+
+            Panel1.BringToFront()
+            MenuItem1.Enabled = True
+            MenuItem4.Enabled = True
+            MenuItem8.Enabled = True
+            MenuItem10.Enabled = True
+            MenuItem19.Enabled = True
+            MenuItem20.Enabled = True
+            Refresh()
+
+            Exit Sub
         End If
 
         'モニターリクエスト送信

@@ -301,13 +301,13 @@ Partial Public Class Form1
     End Sub
 #End Region
     ''' <summary>
-    ''' With Left 100 and Width 640 the result is 370 - 100 = 270. A negative result is replaced by
+    ''' With Left 100 and Width 640 the result is 420 - 100 = 320. A negative result is replaced by
     ''' 10.
     ''' </summary>
     Public Sub GMXYCAL()
-        GMXCL = (Me.Left + Me.Width) / 2 - 100 '全画面
+        GMXCL = Me.Left + Me.Width / 2 - 100 '全画面
         If GMXCL < 0 Then GMXCL = 10
-        GMYCL = (Me.Top + Me.Height) / 2 - 100 '全画面
+        GMYCL = Me.Top + Me.Height / 2 - 100 '全画面
         If GMYCL < 0 Then GMYCL = 10
     End Sub
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -327,6 +327,7 @@ Partial Public Class Form1
             MSG1 = "このアプリケーションを４つ以上起動するとこはできません。"
             MsgBox(MSG1, MsgBoxStyle.Exclamation)
             Me.Close() '終了する
+            Exit Sub
         End If
         ' The title suffix (2) to (4) tells the copies apart; the first copy keeps the designer
         ' title.
@@ -436,11 +437,12 @@ Partial Public Class Form1
         Me.Show()
         PictureBox9.Refresh()
         Dim TMST As Single
-        ' Waits about two seconds with Panel3 in front. No window messages are handled during the
-        ' wait.
+        ' Waits about two seconds, asleep, with Panel3 in front; Abs ends the wait when Timer wraps
+        ' at midnight. No window messages are handled during the wait.
         TMST = Microsoft.VisualBasic.Timer
 LOOPX:
-        If Microsoft.VisualBasic.Timer - TMST > 2 Then GoTo OUTLOOPX
+        If Math.Abs(Microsoft.VisualBasic.Timer - TMST) > 2 Then GoTo OUTLOOPX
+        System.Threading.Thread.Sleep(10)
         GoTo LOOPX
 OUTLOOPX:
         ITMAX = 40

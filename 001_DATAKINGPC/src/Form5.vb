@@ -24,9 +24,9 @@ Public Class Form5
                 ' Str pads positive numbers with a leading space, so YAKEDIT 5 shows " 5枚払出時の".
                 Me.Label2.Text = Str(YAKEDIT) & "枚払出時の"
             Case 16
-                Me.Label2.Text = Str(YAKEDIT) & "BB終了後の"
+                Me.Label2.Text = "BB終了後の"
             Case 17
-                Me.Label2.Text = Str(YAKEDIT) & "RB終了後の"
+                Me.Label2.Text = "RB終了後の"
             Case Else
                 Me.Label2.Text = ""
         End Select

@@ -100,7 +100,7 @@ Public Class Form1
         Dim buffer3() As Byte = reader3.ReadBytes(reader3.BaseStream.Length)
         writer3.Write(buffer3)
         writer3.Close()
-        reader.Close()
+        reader3.Close()
 
         '実行ファイル書き込み処理
         Dim myAssembly2 As System.Reflection.Assembly
