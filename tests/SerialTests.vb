@@ -68,13 +68,15 @@ Public Class SerialTests
         Check.Equal("データキング-PC本体の接続が確認できません。", f.StatusBar1.Panels(1).Text)
         Check.Equal("集計開始(&S) False 0 0", f.Button6.Text & " " & f.Timer1.Enabled & " " & Peek(f, "SKFLG") & " " & Peek(f, "DPOS"))
         ' Nor when the port does not open at all (each try's message answered OK): no count, and
-        ' the data monitor goes back to the main panel.
+        ' both monitors go back to the main panel.
         File.Delete("COM1")
-        Answer(Enumerable.Repeat(Of Object)(DialogResult.OK, 250).ToArray())
+        Answer(Enumerable.Repeat(Of Object)(DialogResult.OK, 350).ToArray())
         Click(f.Button6)
         Check.Equal("集計開始(&S) False 0", f.Button6.Text & " " & f.Timer1.Enabled & " " & Peek(f, "SKFLG"))
         f.MenuItem18.PerformClick()
         Check.Equal("Panel1 False True", InFront(f) & " " & f.Timer6.Enabled & " " & f.MenuItem1.Enabled)
+        f.MenuItem16.PerformClick()
+        Check.Equal("Panel1 False True", InFront(f) & " " & f.Timer5.Enabled & " " & f.MenuItem1.Enabled)
     End Sub
 
     Public Sub CountingFollowsTheDeviceAndAgreesWithItsReplay()

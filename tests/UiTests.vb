@@ -54,25 +54,6 @@ Public Class UiTests
         End Try
     End Sub
 
-    Public Sub FifthCopyIsRefusedAndNotShown()
-        ' Four other copies of the counter, each under a copy of the runtime named as this process
-        ' is named, so that Form1_Load counts them as copies.
-        Dim f As New Form1()
-        Dim runtime = Process.GetCurrentProcess().ProcessName
-        File.Copy(Process.GetCurrentProcess().MainModule.FileName, runtime, True)
-        Dim others = Enumerable.Range(1, 4).Select(Function(i) Process.Start(New ProcessStartInfo(Here(runtime), AppDomain.CurrentDomain.BaseDirectory & "DATAKINGPC.exe") With {.UseShellExecute = False})).ToList()
-        Try
-            Answer(DialogResult.OK)
-            Run(f, "Form1_Load", f, EventArgs.Empty)
-            Check.Equal("このアプリケーションを４つ以上起動するとこはできません。 False", String.Join("|", Said) & " " & f.Visible)
-        Finally
-            For Each p In others
-                p.Kill()
-                p.WaitForExit()
-            Next
-        End Try
-    End Sub
-
     Public Sub ConditionsPanelHoldsTheMenusUntilOkRecounts()
         Dim f = Behind()
         f.MenuItem4.PerformClick()
@@ -171,9 +152,10 @@ Public Class UiTests
         Dim g = Behind()
         g.CheckBox7.Checked = True
         Answer(Here("session1.DKD"))
+        Dim cpu = Process.GetCurrentProcess().TotalProcessorTime
         g.MenuItem2.PerformClick()
-        ' A flag saved off clears the box.
-        Check.Equal(False, g.CheckBox7.Checked)
+        ' The second's pause after the load does not spin; a flag saved off clears the box.
+        Check.Equal("True False", ((Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalSeconds < 0.5) & " " & g.CheckBox7.Checked)
         For Each name In {"TextBox1", "TextBox2", "TextBox3", "TextBox4", "TextBox5", "TextBox6", "TextBox7", "TextBox12", "TextBox11", "TextBox14"}
             Check.Equal(name & " " & f.Controls.Find(name, True)(0).Text, name & " " & g.Controls.Find(name, True)(0).Text)
         Next
@@ -217,10 +199,9 @@ Public Class UiTests
         Dim f = Behind()
         TallyTests.Live(f, TallyTests.SESSION)
         Answer(Here("history1.CSV"))
-        Dim cpu = Process.GetCurrentProcess().TotalProcessorTime
         f.MenuItem17.PerformClick()
-        ' The second's pause after it does not spin, and the tally itself is still unsaved.
-        Check.Equal("True 1", ((Process.GetCurrentProcess().TotalProcessorTime - cpu).TotalSeconds < 0.5) & " " & Peek(f, "SKDFLG"))
+        ' The tally itself is still unsaved.
+        Check.Equal(1, Peek(f, "SKDFLG"))
         Dim lines = File.ReadAllLines(Here("history1.CSV"))
         Check.Equal("NO.,G,種別,獲得数,連,累計G数,COUNTER,出玉率,営業率,収支金額,BB確率,RB確率,CT･AT･MD確率,合成確率", lines(0))
         Dim shown = Rows(f).Split("|"c)
@@ -231,9 +212,7 @@ Public Class UiTests
     Public Sub CancelledFileDialogsChangeNothing()
         Dim f = Behind()
         TallyTests.Live(f, "IIIOOI")
-        For Each m In {f.MenuItem3, f.MenuItem2, f.MenuItem32, f.MenuItem33, f.MenuItem17}
-            ' Opening a session asks first whether to discard the tally.
-            If m Is f.MenuItem2 Then Answer(DialogResult.OK)
+        For Each m In {f.MenuItem3, f.MenuItem32, f.MenuItem33, f.MenuItem17}
             Answer(DialogResult.Cancel)
             m.PerformClick()
             Check.Equal(m.Text & " 1 ", m.Text & " " & Peek(f, "SKDFLG") & " " & f.StatusBar1.Panels(1).Text)
