@@ -94,8 +94,7 @@ Partial Public Class Form1
                 SLPHONT = 28
                 SLPHONT2 = 28
                 SLDOT = 1
-                ' SWP_NOACTIVATE is &H10, so this preset's marker size is 16.
-                MKCSIZE = SWP_NOACTIVATE
+                MKCSIZE = 16
             Case 5
                 ' Scale 5 leaves the sizes to SLAUTOCAL.
                 SLAUTOCAL()
