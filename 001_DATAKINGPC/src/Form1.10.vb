@@ -360,8 +360,8 @@ Partial Public Class Form1
         Dim BY As Single
         Dim AX As Integer
         Dim AY As Integer
-        BX = CType(Me.Size.Width, Single)
-        BY = CType(Me.Size.Height, Single)
+        BX = Me.Size.Width
+        BY = Me.Size.Height
 
         AX = e.X
         ' The graph is laid out on a 630 by 170 base; these factors map base units to pixels.
@@ -394,7 +394,7 @@ Partial Public Class Form1
                     If BY > 480 Then
                         ' The marker line grows with window height above 480. Example: height 652
                         ' gives ((652 - 312) / 170) * 156 = 312.
-                        MAKERYY = CInt(((BY - 312.0F) / 170) * 156)
+                        MAKERYY = ((BY - 312) / 170) * 156
                     Else
                         MAKERYY = 155
                     End If
@@ -579,8 +579,8 @@ Partial Public Class Form1
 
         ' Clears any previous mark before drawing this one.
         PictureBox1.Refresh()
-        BX = CType(Me.Size.Width, Single)
-        BY = CType(Me.Size.Height, Single)
+        BX = Me.Size.Width
+        BY = Me.Size.Height
         MKMAGX = PictureBox1.Width / 630
         MKMAGY = PictureBox1.Height / 170
 
@@ -726,8 +726,8 @@ Partial Public Class Form1
 
         Dim BX As Single
         Dim BY As Single
-        BX = CType(Me.Size.Width, Single)
-        BY = CType(Me.Size.Height, Single)
+        BX = Me.Size.Width
+        BY = Me.Size.Height
         MKMAGX = PictureBox1.Width / 630
         MKMAGY = PictureBox1.Height / 170
         Dim MRFX As Single

@@ -197,7 +197,7 @@ Partial Public Class Form1
         ' RENMAX keeps the longest run seen, and SUDISP shows it.
         If RENMAX < RENCSU Then RENMAX = RENCSU
         ' Each rate is skipped on a zero count to avoid dividing by zero. CInt rounds halves to
-        ' even, so 1000 / 3 shows 333.
+        ' even, so 1000 / 400 (2.5) shows 2.
         If BCOUNT <> 0 Then
             ListView1.Items(0).SubItems(10).Text = STR1(CInt(TGCOUNT / BCOUNT))
         End If
@@ -212,14 +212,14 @@ Partial Public Class Form1
         End If
         ' The sign is built by hand. The negative case passes INCOUNT - OUTCOUNT, so STR1 gets a
         ' positive value.
-        If CInt(OUTCOUNT - INCOUNT) > 0 Then ListView1.Items(0).SubItems(6).Text = "+" + STR1(CInt(OUTCOUNT - INCOUNT))
-        If CInt(OUTCOUNT - INCOUNT) = 0 Then ListView1.Items(0).SubItems(6).Text = "0"
-        If CInt(OUTCOUNT - INCOUNT) < 0 Then ListView1.Items(0).SubItems(6).Text = "-" + STR1(CInt(INCOUNT - OUTCOUNT))
+        If OUTCOUNT - INCOUNT > 0 Then ListView1.Items(0).SubItems(6).Text = "+" + STR1(OUTCOUNT - INCOUNT)
+        If OUTCOUNT - INCOUNT = 0 Then ListView1.Items(0).SubItems(6).Text = "0"
+        If OUTCOUNT - INCOUNT < 0 Then ListView1.Items(0).SubItems(6).Text = "-" + STR1(INCOUNT - OUTCOUNT)
         Dim KETA As Integer
         If INCOUNT <> 0 And OUTCOUNT <> 0 Then
             ' OUTCOUNT / INCOUNT scaled by 10000 gives the percentage times 100, so the last two
-            ' digits become the decimals. Example: 1234 out for 1000 in gives 12340, shown as "
-            ' 123.40%".
+            ' digits become the decimals. Example: 1234 out for 1000 in gives 12340, shown as
+            ' " 123.40%".
             DDRITU = OUTCOUNT / INCOUNT * 10000
             ' The lower bound keeps at least three digits, so the two-digit split below always has
             ' a leading part. Str puts a leading space before positive numbers, and that space
@@ -340,9 +340,9 @@ Partial Public Class Form1
         If BNFLG = 0 Then
             TextBox6.ForeColor = Color.White
             If KDISP = 0 Then
-                If CInt(OUTCOUNT - INCOUNT) > 0 Then TextBox6.Text = "+" + STR1(CInt(OUTCOUNT - INCOUNT))
-                If CInt(OUTCOUNT - INCOUNT) = 0 Then TextBox6.Text = "0"
-                If CInt(OUTCOUNT - INCOUNT) < 0 Then TextBox6.Text = "-" + STR1(CInt(INCOUNT - OUTCOUNT))
+                If OUTCOUNT - INCOUNT > 0 Then TextBox6.Text = "+" + STR1(OUTCOUNT - INCOUNT)
+                If OUTCOUNT - INCOUNT = 0 Then TextBox6.Text = "0"
+                If OUTCOUNT - INCOUNT < 0 Then TextBox6.Text = "-" + STR1(INCOUNT - OUTCOUNT)
             Else
                 If NKIN > 0 Then TextBox6.Text = "+" + STR1(NKIN) + "円"
                 If NKIN = 0 Then TextBox6.Text = "0円"
@@ -357,26 +357,26 @@ Partial Public Class Form1
         ' MGTCOUNT keeps the highest NGTCOUNT seen.
         If MGTCOUNT < NGTCOUNT Then MGTCOUNT = NGTCOUNT
         TextBox7.Text = STR2(GNCOUNT, 4)
-        TextBox12.Text = CInt(TGCOUNT)
+        TextBox12.Text = TGCOUNT
         TextBox4.Text = STR3(INCOUNT, 6)
         TextBox5.Text = STR3(OUTCOUNT, 6)
         TextBox13.Text = MGTCOUNT
-        TextBox1.Text = CInt(BCOUNT)
+        TextBox1.Text = BCOUNT
         If BCOUNT <> 0 Then TextBox8.Text = "1/" + STR1(CInt(TGCOUNT / BCOUNT)) Else TextBox8.Text = "1/-"
         If HOKUTO = 0 Then
-            TextBox2.Text = CInt(RCOUNT)
+            TextBox2.Text = RCOUNT
             If RCOUNT <> 0 Then TextBox9.Text = "1/" + STR1(CInt(TGCOUNT / RCOUNT)) Else TextBox9.Text = "1/-"
         Else
-            TextBox2.Text = CInt(HACOUNT)
+            TextBox2.Text = HACOUNT
             If HACOUNT <> 0 Then TextBox9.Text = "1/" + STR1(CInt(TGCOUNT / HACOUNT)) Else TextBox9.Text = "1/-"
         End If
         If CTENABLE = 1 Then
             If HOKUTO = 0 Then
-                TextBox3.Text = CInt(CCOUNT)
+                TextBox3.Text = CCOUNT
             Else
-                TextBox3.Text = CInt(RENMAX)
+                TextBox3.Text = RENMAX
             End If
-        Else : TextBox3.Text = CInt(RENMAX)
+        Else : TextBox3.Text = RENMAX
         End If
         If CCOUNT <> 0 Then TextBox10.Text = "1/" + STR1(CInt(TGCOUNT / CCOUNT)) Else TextBox10.Text = "1/-"
         If EGDISP = 0 Then
@@ -415,7 +415,7 @@ Partial Public Class Form1
         ' The image is picked again only once PICCOUNT is 0 or less. Each pick sets a hold value
         ' that grows with the tier. Example: net +400 selects coin-3 and holds 50.
         If PICCOUNT <= 0 Then
-            Select Case CInt(OUTCOUNT - INCOUNT)
+            Select Case OUTCOUNT - INCOUNT
                 Case -9999999 To 0
                     PICNO = 1 : Dim s As IO.Stream = CLS1.GetManifestResourceStream(CLS1.GetName().Name + ".coin-1.gif")
                     PictureBox2.Image = Image.FromStream(s) : PICCOUNT = 15
@@ -447,7 +447,7 @@ Partial Public Class Form1
         End If
         ' When the net falls to 0 or below with less than 20 left on the hold, this switches back
         ' to coin-1 early. PICCOUNT is left unchanged.
-        If PICCOUNT < 20 And CInt(OUTCOUNT - INCOUNT) <= 0 And PICNO <> 1 Then
+        If PICCOUNT < 20 And OUTCOUNT - INCOUNT <= 0 And PICNO <> 1 Then
             PICNO = 1
             Dim s As IO.Stream = CLS1.GetManifestResourceStream(CLS1.GetName().Name + ".coin-1.gif")
             PictureBox2.Image = Image.FromStream(s)

@@ -179,11 +179,11 @@ Partial Public Class Form1
             GoTo 902
         End If
         Dim X1 As Integer
-        X1 = CInt((X / Y) * 10000)
+        X1 = (X / Y) * 10000
         If (X1 >= 100000000) Or (X1 <= 100) Then
             GoTo 902
         End If
-        Y1 = Str(Int(X1))
+        Y1 = Str(X1)
         Y2 = Len(Y1)
         PCENT = Mid(Y1, 1, Y2 - 2) & "." & Mid(Y1, Y2 - 1, 2) & "%"
 902:
