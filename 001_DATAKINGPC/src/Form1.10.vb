@@ -819,7 +819,7 @@ Partial Public Class Form1
                     End If
 
 
-                    INBC = INBC + -1
+                    INBC = INBC - 1
                 Loop While INBC >= 0
 
             End If

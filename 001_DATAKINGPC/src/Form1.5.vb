@@ -10,87 +10,87 @@ Partial Public Class Form1
     ''' cleared.
     ''' </summary>
     Public Sub DTINIT()
-        IN3C = &H0S
-        IN3MODE = &H0S
+        IN3C = 0
+        IN3MODE = 0
 
-        LIMFLG = &H0S
-        SKDFLG = &H0S
+        LIMFLG = 0
+        SKDFLG = 0
         KOKAN = 5
 
         ComboBox6.Text = 5
 
         ' Removes BPOS rows from the top, so this must run before BPOS is cleared below. It fails
         ' if the list holds fewer rows than BPOS.
-        For ks% = &H0S To BPOS - &H1S
+        For KS% = 0 To BPOS - 1
             ListView1.Items.RemoveAt(0)
         Next
 
-        For KS% = &H1S To 100
-            CTCI(KS%) = &H0S
-            CTCO(KS%) = &H0S
+        For KS% = 1 To 100
+            CTCI(KS%) = 0
+            CTCO(KS%) = 0
         Next
 
-        CTCC = &H0S
+        CTCC = 0
 
-        DPOS = &H0S
-        CTHPOS = &H0S
-        BPOS = &H0S
-        BNPOS = &H0S
-        SKFLG = &H0S
+        DPOS = 0
+        CTHPOS = 0
+        BPOS = 0
+        BNPOS = 0
+        SKFLG = 0
 
-        INCOUNT = &H0S
-        OUTCOUNT = &H0S
-        INBCOUNT = &H0S
-        GNCOUNT = &H0S
-        TGCOUNT = &H0S
-        BNCOUNT = &H0S
-        HACOUNT = &H0S
-        MGTCOUNT = &H0S
-        NGTCOUNT = &H0S
-        HGTCOUNT = &H0S
-        BCOUNT = &H0S
-        RCOUNT = &H0S
-        CCOUNT = &H0S
-        BNFLG = &H0S
-        RNFLG = &H0S
-        CNFLG = &H0S
+        INCOUNT = 0
+        OUTCOUNT = 0
+        INBCOUNT = 0
+        GNCOUNT = 0
+        TGCOUNT = 0
+        BNCOUNT = 0
+        HACOUNT = 0
+        MGTCOUNT = 0
+        NGTCOUNT = 0
+        HGTCOUNT = 0
+        BCOUNT = 0
+        RCOUNT = 0
+        CCOUNT = 0
+        BNFLG = 0
+        RNFLG = 0
+        CNFLG = 0
         DDRITU = 0!
         STWK = ""
-        DSPON = &H0S
-        NSETI = &H0S
+        DSPON = 0
+        NSETI = 0
         HTC = ""
-        PICNO = &H0S
-        BMARK = &H0S
-        BIGENABLE = &H0S
-        REGENABLE = &H0S
-        CTENABLE = &H0S
-        SINDISABLE = &H0S
-        SINCHECKG = &H0S
-        CT3CHECKG = &H0S
-        CTSENSER = &H1S
-        BNSTCFLG = &H0S
-        CTNAME = &H0S
-        CTBIG = &H0S
-        BRESET = &H0S
-        RRESET = &H0S
-        CRESET = &H0S
-        BBRK = &H0S
-        RBRK = &H0S
-        CBRK = &H0S
-        BSFLG1 = &H0S
-        BSFLG2 = &H0S
-        YAKC = &H0S
+        PICNO = 0
+        BMARK = 0
+        BIGENABLE = 0
+        REGENABLE = 0
+        CTENABLE = 0
+        SINDISABLE = 0
+        SINCHECKG = 0
+        CT3CHECKG = 0
+        CTSENSER = 1
+        BNSTCFLG = 0
+        CTNAME = 0
+        CTBIG = 0
+        BRESET = 0
+        RRESET = 0
+        CRESET = 0
+        BBRK = 0
+        RBRK = 0
+        CBRK = 0
+        BSFLG1 = 0
+        BSFLG2 = 0
+        YAKC = 0
 
-        HOKUTO = &H0S
+        HOKUTO = 0
 
         CheckBox4.Checked = False
         RadioButton1.Checked = True
         RadioButton3.Checked = False
         RadioButton4.Checked = False
         RadioButton5.Checked = False
-        ComboBox3.SelectedIndex = &H1S
-        ComboBox4.SelectedIndex = &H1S
-        ComboBox1.SelectedIndex = &H1S
+        ComboBox3.SelectedIndex = 1
+        ComboBox4.SelectedIndex = 1
+        ComboBox1.SelectedIndex = 1
         CheckBox5.Checked = False
         CheckBox6.Checked = False
         CheckBox1.Checked = False
@@ -100,9 +100,9 @@ Partial Public Class Form1
 
         SETGAMEN()
 
-        GCMAX = &H0S
-        GCMIN = &H0S
-        GCSABUN = &H0S
+        GCMAX = 0
+        GCMIN = 0
+        GCSABUN = 0
 
         SKNAME = "無題"
         TextBox11.Text = SKNAME
@@ -126,38 +126,38 @@ Partial Public Class Form1
         PICCOUNT = 0
         PICNO = 0
 
-        NGRMODE = &H1S
-        MAXLOW = &H0S
+        NGRMODE = 1
+        MAXLOW = 0
 
-        NKIN = &H0S
+        NKIN = 0
 
         EERITU = 0!
-        BSCOUNTIN = &H0S
-        BSCOUNTOUT = &H0S
-        CYSTOP = &H0S
-        CYALL1 = &H0S
-        CYALL2 = &H0S
-        CYALL3 = &H0S
-        CYALL4 = &H0S
-        CYJAC = &H0S
-        SLGCOUNT = &H0S
-        CYMCOUNT = &H0S
-        RCYMCOUNT = &H0S
-        SLBBGFLG = &H0S
-        SLRBGFLG = &H0S
-        SLBGC = &H0S
-        SLRGC = &H0S
-        RENCSU = &H0S
-        RENMAX = &H0S
+        BSCOUNTIN = 0
+        BSCOUNTOUT = 0
+        CYSTOP = 0
+        CYALL1 = 0
+        CYALL2 = 0
+        CYALL3 = 0
+        CYALL4 = 0
+        CYJAC = 0
+        SLGCOUNT = 0
+        CYMCOUNT = 0
+        RCYMCOUNT = 0
+        SLBBGFLG = 0
+        SLRBGFLG = 0
+        SLBGC = 0
+        SLRGC = 0
+        RENCSU = 0
+        RENMAX = 0
 
         CYCLEAR()
 
         SLSET()
 
-        GIN = &H0S
-        GIN2 = &H0S
-        GIN3 = &H0S
-        GOUT = &H0S
+        GIN = 0
+        GIN2 = 0
+        GIN3 = 0
+        GOUT = 0
         GXCP = 1
         SLX1 = GXSTART
         SLY1 = GYSTART
@@ -177,10 +177,10 @@ Partial Public Class Form1
         ' YAKSET1 goes back to the defaults in YAKSET0, and YAKSET2 to YAKSET5 are cleared.
         For KS% = 1 To 17
             YAKSET1(KS%) = YAKSET0(KS%)
-            YAKSET2(KS%) = &H0S
-            YAKSET3(KS%) = &H0S
-            YAKSET4(KS%) = &H0S
-            YAKSET5(KS%) = &H0S
+            YAKSET2(KS%) = 0
+            YAKSET3(KS%) = 0
+            YAKSET4(KS%) = 0
+            YAKSET5(KS%) = 0
         Next
         SUDISP()
         BTCHG()
@@ -188,7 +188,7 @@ Partial Public Class Form1
         DISPGALL()
 
         '2f-003d-------
-        If F2OPEN = &H1S Then
+        If F2OPEN = 1 Then
             ' FM2 is refreshed only while it is open.
             FM2.F2PDISPALL()
             FM2.F2CDISPALL()
@@ -197,108 +197,108 @@ Partial Public Class Form1
         '---------------
     End Sub
     Public Sub CYCLEAR()
-        For KS% = &H0S To 30
-            CYCOUNT1(KS%) = &H0S
-            CYCOUNT2(KS%) = &H0S
-            CYCOUNT3(KS%) = &H0S
-            CYCOUNT4(KS%) = &H0S
+        For KS% = 0 To 30
+            CYCOUNT1(KS%) = 0
+            CYCOUNT2(KS%) = 0
+            CYCOUNT3(KS%) = 0
+            CYCOUNT4(KS%) = 0
         Next
-        CYALL1 = &H0S
-        CYALL2 = &H0S
-        CYALL3 = &H0S
-        CYALL4 = &H0S
+        CYALL1 = 0
+        CYALL2 = 0
+        CYALL3 = 0
+        CYALL4 = 0
     End Sub
     ''' <summary>
     ''' Clears counters and rebuilds them from the recorded data. The name, combo box choices and
     ''' YAKSET tables are left as they are.
     ''' </summary>
     Public Sub DTINIT2()
-        IN3C = &H0S
+        IN3C = 0
 
 
-        LIMFLG = &H0S
-        SKDFLG = &H0S
-        For KS% = &H0S To BPOS - &H1S
+        LIMFLG = 0
+        SKDFLG = 0
+        For KS% = 0 To BPOS - 1
             ListView1.Items.RemoveAt(0)
         Next
 
-        For ks% = &H1S To 100
-            CTCI(KS%) = &H0S
-            CTCO(KS%) = &H0S
+        For KS% = 1 To 100
+            CTCI(KS%) = 0
+            CTCO(KS%) = 0
         Next
 
-        CTCC = &H0S
+        CTCC = 0
 
         ' DPOS is not cleared here, unlike in DTINIT, because the recorded data in SKDATA is
         ' replayed below.
-        CTHPOS = &H0S
-        BPOS = &H0S
-        BNPOS = &H0S
-        SKFLG = &H0S
-        INCOUNT = &H0S
-        OUTCOUNT = &H0S
-        INBCOUNT = &H0S
-        GNCOUNT = &H0S
-        TGCOUNT = &H0S
-        BNCOUNT = &H0S
-        HACOUNT = &H0S
-        MGTCOUNT = &H0S
-        NGTCOUNT = &H0S
-        HGTCOUNT = &H0S
-        BCOUNT = &H0S
-        RCOUNT = &H0S
-        CCOUNT = &H0S
-        BNFLG = &H0S
-        RNFLG = &H0S
-        CNFLG = &H0S
-        YAKC = &H0S
+        CTHPOS = 0
+        BPOS = 0
+        BNPOS = 0
+        SKFLG = 0
+        INCOUNT = 0
+        OUTCOUNT = 0
+        INBCOUNT = 0
+        GNCOUNT = 0
+        TGCOUNT = 0
+        BNCOUNT = 0
+        HACOUNT = 0
+        MGTCOUNT = 0
+        NGTCOUNT = 0
+        HGTCOUNT = 0
+        BCOUNT = 0
+        RCOUNT = 0
+        CCOUNT = 0
+        BNFLG = 0
+        RNFLG = 0
+        CNFLG = 0
+        YAKC = 0
         DDRITU = 0!
         STWK = ""
-        DSPON = &H0S
-        NSETI = &H0S
+        DSPON = 0
+        NSETI = 0
         HTC = ""
-        PICNO = &H0S
-        BMARK = &H0S
-        BIGENABLE = &H0S
-        REGENABLE = &H0S
-        BRESET = &H0S
-        RRESET = &H0S
-        CRESET = &H0S
-        BBRK = &H0S
-        RBRK = &H0S
-        CBRK = &H0S
-        BSFLG1 = &H0S
-        BSFLG2 = &H0S
-        CT3CHECKG = &H0S
-        SINCHECKG = &H0S
+        PICNO = 0
+        BMARK = 0
+        BIGENABLE = 0
+        REGENABLE = 0
+        BRESET = 0
+        RRESET = 0
+        CRESET = 0
+        BBRK = 0
+        RBRK = 0
+        CBRK = 0
+        BSFLG1 = 0
+        BSFLG2 = 0
+        CT3CHECKG = 0
+        SINCHECKG = 0
 
-        MAXLOW = &H0S
-        NKIN = &H0S
+        MAXLOW = 0
+        NKIN = 0
 
         EERITU = 0!
-        BSCOUNTIN = &H0S
-        BSCOUNTOUT = &H0S
-        CYSTOP = &H0S
-        CYALL1 = &H0S
-        CYALL2 = &H0S
-        CYALL3 = &H0S
-        CYALL4 = &H0S
-        CYJAC = &H0S
-        SLGCOUNT = &H0S
-        CYMCOUNT = &H0S
-        RCYMCOUNT = &H0S
-        SLBBGFLG = &H0S
-        SLRBGFLG = &H0S
-        SLBGC = &H0S
-        SLRGC = &H0S
-        RENCSU = &H0S
-        RENMAX = &H0S
+        BSCOUNTIN = 0
+        BSCOUNTOUT = 0
+        CYSTOP = 0
+        CYALL1 = 0
+        CYALL2 = 0
+        CYALL3 = 0
+        CYALL4 = 0
+        CYJAC = 0
+        SLGCOUNT = 0
+        CYMCOUNT = 0
+        RCYMCOUNT = 0
+        SLBBGFLG = 0
+        SLRBGFLG = 0
+        SLBGC = 0
+        SLRGC = 0
+        RENCSU = 0
+        RENMAX = 0
 
         Label25.Text = ""
 
-        GCMAX = &H0S
-        GCMIN = &H0S
-        GCSABUN = &H0S
+        GCMAX = 0
+        GCMIN = 0
+        GCSABUN = 0
 
         Timer2.Enabled = False
         Timer3.Enabled = False
@@ -311,7 +311,7 @@ Partial Public Class Form1
         TextBox3.BackColor = Color.Black
         TextBox3.ForeColor = Color.Yellow
 
-        PICCOUNT = &H0S
+        PICCOUNT = 0
 
         ReDim YAKS(20000)
         ReDim YAKG(20000)
@@ -324,11 +324,11 @@ Partial Public Class Form1
         ' index while each code is replayed through DSHUKEI, stepping it once per code.
         Dim IDPOS As Integer
         IDPOS = DPOS
-        DPOS = &H0S
-        For ks% = &H0S To IDPOS - &H1S
+        DPOS = 0
+        For KS% = 0 To IDPOS - 1
             HTC = Chr(SKDATA(DPOS))
             DSHUKEI()
-            DPOS = DPOS + &H1S
+            DPOS = DPOS + 1
         Next
         ' NGRMODE follows GRMODE, so DISPGALL draws only in mode 1.
         NGRMODE = GRMODE
@@ -357,9 +357,9 @@ Partial Public Class Form1
     End Sub
     Public Sub DISPGALL()
         ' Draws only in mode 1. NLMODE = 0 keeps LINEMAKE from refreshing the picture per segment.
-        If NGRMODE <> &H1S Then Exit Sub
+        If NGRMODE <> 1 Then Exit Sub
         DISPGSC()
-        NLMODE = &H0S
+        NLMODE = 0
 
         Dim BPEN1 As New Drawing.Pen(Color.Black, SLDOT)
 
@@ -367,18 +367,18 @@ Partial Public Class Form1
         Dim BRC2 As New Drawing.SolidBrush(Color.SkyBlue)
         Dim SFONT1 As New Font("ＭＳ Ｐゴシック", SLPHONT, FontStyle.Regular)
 
-        GIN = &H0S
-        GIN2 = &H0S
-        GIN3 = &H0S
-        GOUT = &H0S
+        GIN = 0
+        GIN2 = 0
+        GIN3 = 0
+        GOUT = 0
         GXCP = 1
 
         SLX1 = GXSTART
         SLY1 = GYSTART
-        SLBBGFLG = &H0S
-        SLRBGFLG = &H0S
-        SLBGC = &H0S
-        SLRGC = &H0S
+        SLBBGFLG = 0
+        SLRBGFLG = 0
+        SLBGC = 0
+        SLRGC = 0
         ReDim SLPC(600)
         ReDim SLPB(600)
         ReDim SLPK(600)
@@ -390,14 +390,14 @@ Partial Public Class Form1
         ReDim LCG(2500)
         ReDim LCY(2500)
         ' With no records, the empty frame from DISPGSC stays as drawn.
-        If DPOS = &H0S Then Exit Sub
+        If DPOS = 0 Then Exit Sub
 
         GGG = Graphics.FromImage(PictureBox1.Image)
 
-        MBFLG = &H0S
-        MBEFLG = &H0S
-        MBCOUNT = &H0S
-        For ks% = &H0S To DPOS - &H1S
+        MBFLG = 0
+        MBEFLG = 0
+        MBCOUNT = 0
+        For KS% = 0 To DPOS - 1
 
             LINEMAKE(Chr(SKDATA(KS%)), GGG, BPEN1, BRC1, BRC2, SFONT1)
         Next
@@ -416,19 +416,19 @@ Partial Public Class Form1
 LMTOP:
         Select Case DC
             Case "B"
-                SLBBGFLG = &H1S
-                SLBGC = SLBGC + &H1S
+                SLBBGFLG = 1
+                SLBGC = SLBGC + 1
                 LNBGX(SLBGC) = Int(SLX1 / SLSCALEX)
                 LNBGY(SLBGC) = Int(SLY1 / SLSCALEY)
             Case "b"
-                SLBBGFLG = &H0S
+                SLBBGFLG = 0
             Case "R"
                 ' A regular bonus start is ignored while one is already shaded or when SINDISABLE
                 ' is nonzero.
-                If SLRBGFLG = &H0S Then
+                If SLRBGFLG = 0 Then
                     If SINDISABLE = 0 Then
-                        SLRBGFLG = &H1S
-                        SLRGC = SLRGC + &H1S
+                        SLRBGFLG = 1
+                        SLRGC = SLRGC + 1
                         ' SLRGC is capped at 1000, so further regular bonus starts overwrite the
                         ' last slot of LNRGX and LNRGY.
                         If SLRGC > 1000 Then SLRGC = 1000
@@ -444,8 +444,8 @@ LMTOP:
                         ' regular bonus start by jumping back with DC set to "R". Later "C" codes
                         ' are ignored while MBFLG or MBEFLG is set.
                         DC = "R"
-                        MBFLG = &H1S
-                        MBEFLG = &H0S
+                        MBFLG = 1
+                        MBEFLG = 0
                         MBCOUNT = 0
                         GoTo LMTOP
                     Else
@@ -457,45 +457,45 @@ LMTOP:
             Case "c"
                 If CheckBox8.Checked = True And CheckBox4.Checked = True Then
                     MBCOUNT = 0
-                    SLRBGFLG = &H0S
-                    If MBFLG = &H1S Then
-                        MBEFLG = &H1S
-                        MBFLG = &H0S
+                    SLRBGFLG = 0
+                    If MBFLG = 1 Then
+                        MBEFLG = 1
+                        MBFLG = 0
                     End If
                 End If
             Case "r"
-                SLRBGFLG = &H0S
+                SLRBGFLG = 0
             Case "O"
-                GOUT = GOUT + &H1S
+                GOUT = GOUT + 1
             Case "I"
                 If CheckBox8.Checked = True And CheckBox4.Checked = True Then
-                    If MBEFLG = &H1S Then
+                    If MBEFLG = 1 Then
                         MBCOUNT = MBCOUNT + 1
                         ' After a "c", "C" codes stay ignored until five "I" codes have passed.
                         ' Then MBFLG and MBEFLG are cleared so the next "C" can start shading
                         ' again.
                         If MBCOUNT > 4 Then
-                            SLRBGFLG = &H0S
-                            MBFLG = &H0S
-                            MBEFLG = &H0S
+                            SLRBGFLG = 0
+                            MBFLG = 0
+                            MBEFLG = 0
                         End If
                     End If
                 End If
                 ' GIN3 counts only inputs outside both bonus periods. It feeds the game counts
                 ' kept in LCG, SLPC and LNPC.
-                If SLBBGFLG = &H0S And SLRBGFLG = &H0S Then
-                    GIN3 = GIN3 + &H1S
+                If SLBBGFLG = 0 And SLRBGFLG = 0 Then
+                    GIN3 = GIN3 + 1
                 End If
                 ' With SLBNSET = 1, inputs during bonus periods do not advance the x axis;
                 ' otherwise every input does.
-                If SLBNSET = &H1S Then
-                    If SLBBGFLG = &H0S And SLRBGFLG = &H0S Then
-                        GIN2 = GIN2 + &H1S
+                If SLBNSET = 1 Then
+                    If SLBBGFLG = 0 And SLRBGFLG = 0 Then
+                        GIN2 = GIN2 + 1
                     End If
                 Else
-                    GIN2 = GIN2 + &H1S
+                    GIN2 = GIN2 + 1
                 End If
-                GIN = GIN + &H1S
+                GIN = GIN + 1
 
                 ' A new segment is drawn only once Int(GIN2 / 3) passes the next x step, GXGRID1 *
                 ' GXCP. With GXGRID1 = 2 and GXCP = 5 that happens at GIN2 = 33, since Int(33 / 3)
@@ -520,10 +520,10 @@ LMTOP:
 
                     SLX2 = GXSTART + GXCP
 
-                    If SLBBGFLG = &H1S And SLBLINE = 1 Then
+                    If SLBBGFLG = 1 And SLBLINE = 1 Then
                         GGG.FillRectangle(BRC1, SLX1, 1 * SLSCALEY, SLX2 - SLX1, 155 * SLSCALEY)
                     End If
-                    If SLRBGFLG = &H1S And SLRLINE = &H1S Then
+                    If SLRBGFLG = 1 And SLRLINE = 1 Then
                         GGG.FillRectangle(BRC2, SLX1, 1 * SLSCALEY, SLX2 - SLX1, 155 * SLSCALEY)
                     End If
                     GGG.DrawLine(PN1, SLX1, SLY1, SLX2, SLY2)
@@ -554,7 +554,7 @@ LMTOP:
                     GXCP = GXCP + 1
                     ' NLMODE is set to 1 only by DISPGPART, so a full redraw does not refresh the
                     ' picture per segment.
-                    If NLMODE = &H1S Then
+                    If NLMODE = 1 Then
                         PictureBox1.Refresh()
                     End If
                 End If
@@ -580,7 +580,7 @@ LMTOP:
             DISPGALL()
             Exit Sub
         End If
-        NLMODE = &H1S
+        NLMODE = 1
         ' Appends only the record at index DPOS.
         LINEMAKE(Chr(SKDATA(DPOS)), GGG, BPEN1, BRC1, BRC2, SFONT1)
 
@@ -650,10 +650,10 @@ LMTOP:
         Dim BR4 As New Drawing.SolidBrush(Color.FromArgb(0, 240, 240))
 
         Dim SFONT1 As New Font("ＭＳ ゴシック", SLPHONT, FontStyle.Regular)
-        Dim bc1% = &H0S
+        Dim bc1% = 0
         ' bcmax% starts at 1 so Sy! below is never zero.
         Dim bcmax% = 1
-        Dim HOKU%, bw%, hc%, x%, wx%, wx2%, wy%
+        Dim hoku%, bw%, hc%, x%, wx%, wx2%, wy%
         Dim hc2 As Integer
         Dim Sy!
         Dim wsg4 As String
@@ -664,23 +664,23 @@ LMTOP:
         PictureBox1.Image = New Bitmap(630 * SLSCALEX, 170 * SLSCALEY)
         GGG = Graphics.FromImage(PictureBox1.Image)
 
-        bc1% = &H0S
-        HOKU% = &H0S
-        For ks% = &H0S To BNPOS - &H1S
+        bc1% = 0
+        HOKU% = 0
+        For ks% = 0 To BNPOS - 1
 
             ' Entries with BNS = 3 are left out of the bar chart.
-            If BNS(ks%) <> &H3S Then
+            If BNS(ks%) <> 3 Then
                 wbc(bc1%) = BNC(ks%)
                 wbs(bc1%) = BNS(ks%)
                 If bcmax% < wbc(bc1%) Then bcmax% = wbc(bc1%)
-                bc1% = bc1% + &H1S
+                bc1% = bc1% + 1
             End If
         Next
         With GGG
             .FillRectangle(BR1, 50 * SLSCALEX, 1 * SLSCALEY, 549 * SLSCALEX, 155 * SLSCALEY)
             .DrawRectangle(PN2, 50 * SLSCALEX, 1 * SLSCALEY, 549 * SLSCALEX, 155 * SLSCALEY)
 
-            If bc1% = &H0S Then
+            If bc1% = 0 Then
                 .DrawString("ボーナスのデータはありません。", SFONT1, Brushes.Black, 45 * SLSCALEX, 158 * SLSCALEY)
                 Exit Sub
             End If
@@ -697,7 +697,7 @@ LMTOP:
                     hc% = 30 - bw%
                 End If
             Else
-                hc% = &H0S
+                hc% = 0
             End If
 
             ' Scales the bars so the tallest one is 152 units high.
@@ -712,9 +712,9 @@ LMTOP:
                     hc2 = bw%
                     bw% = bw% * 2 + hc%
                 Case 181 To 270
-                    x% = &H0S
+                    x% = 0
                     bw% = 2
-                    hc2 = &H0S
+                    hc2 = 0
                 Case 271 To 540
                     x% = 0
                     bw% = 1
@@ -723,19 +723,19 @@ LMTOP:
                 Case 541 To 1000
                     x% = bc1% - 540
                     bw% = 1
-                    hc2 = &H0S
+                    hc2 = 0
             End Select
 ab:
             wx2% = wx% + hc2
             wy% = Int(wbc(x%) / Sy!)
-            If wbs(x%) = &H1S Then
+            If wbs(x%) = 1 Then
                 .FillRectangle(BR2, wx2% * SLSCALEX, (155 - wy%) * SLSCALEY, bw% * SLSCALEX, wy% * SLSCALEY)
             Else
                 .FillRectangle(BR3, wx2% * SLSCALEX, (155 - wy%) * SLSCALEY, bw% * SLSCALEX, wy% * SLSCALEY)
             End If
             ' Draws bars for x% up to bc1% - 1.
-            If x% = bc1% - &H1S Then GoTo abend
-            x% = x% + &H1S
+            If x% = bc1% - 1 Then GoTo abend
+            x% = x% + 1
             wx% = wx% + bw% + hc2
             GoTo ab
 abend:
