@@ -302,32 +302,32 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem37.Click
-        Dim TMPD As Integer
-        TMPD = MKSIZE
+        Dim OLDMKSIZE As Integer
+        OLDMKSIZE = MKSIZE
         MKSIZE = 3
         SETCONDITION()
         ' Redraws only when the size actually changed and the full graph is shown.
-        If TMPD <> MKSIZE And NGRMODE = 1 Then
+        If OLDMKSIZE <> MKSIZE And NGRMODE = 1 Then
             DISPGALL()
         End If
     End Sub
 
     Private Sub MenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem38.Click
-        Dim TMPD As Integer
-        TMPD = MKSIZE
+        Dim OLDMKSIZE As Integer
+        OLDMKSIZE = MKSIZE
         MKSIZE = 2
         SETCONDITION()
-        If TMPD <> MKSIZE And NGRMODE = 1 Then
+        If OLDMKSIZE <> MKSIZE And NGRMODE = 1 Then
             DISPGALL()
         End If
     End Sub
 
     Private Sub MenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem39.Click
-        Dim TMPD As Integer
-        TMPD = MKSIZE
+        Dim OLDMKSIZE As Integer
+        OLDMKSIZE = MKSIZE
         MKSIZE = 1
         SETCONDITION()
-        If TMPD <> MKSIZE And NGRMODE = 1 Then
+        If OLDMKSIZE <> MKSIZE And NGRMODE = 1 Then
 
             DISPGALL()
 

@@ -150,13 +150,13 @@ Partial Public Class Form1
 
         Dim COUNTBX As Integer
         Dim COUNTRX As Integer
-        Dim COUNTXY As Integer
+        Dim COUNTCX As Integer
 
         ' These counts are captured before processing so the chart below is redrawn only when this
         ' tick changed one of them.
         COUNTBX = BCOUNT
         COUNTRX = RCOUNT
-        COUNTXY = CCOUNT
+        COUNTCX = CCOUNT
 
 
         DSPON = 1
@@ -192,7 +192,7 @@ Partial Public Class Form1
         SUDISP()
 
 
-        If COUNTBX <> BCOUNT Or COUNTRX <> RCOUNT Or COUNTXY <> CCOUNT Then
+        If COUNTBX <> BCOUNT Or COUNTRX <> RCOUNT Or COUNTCX <> CCOUNT Then
             Select Case GRMODE
 
                 Case 2

@@ -52,7 +52,6 @@ Partial Public Class Form1
     '*******************************
     Public Sub fREAD()
         Dim msg As String
-        Dim LINE As String
         Dim strx As String
         Dim OpenFileDialog1 = New OpenFileDialog()
         '------------------------
@@ -83,7 +82,7 @@ Partial Public Class Form1
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             StatusBar1.Panels(1).Text = "集計ファイルを読み込み中････"
             Refresh()
-            Dim num As Integer
+            Dim KN1 As Integer
             FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input)
             ' An empty file goes to the error path, which also calls DTINIT, so the current tally
             ' is cleared.
@@ -110,8 +109,7 @@ Partial Public Class Form1
                 End If
                 Select Case Mid(strx, 1, 1)
                     Case "Q"
-                        LINE = Mid(strx, 2, 1)
-                        Select Case LINE
+                        Select Case Mid(strx, 2, 1)
                             Case "1"
                                 ' The name is everything after the two-character tag and may be
                                 ' empty.
@@ -222,28 +220,28 @@ Partial Public Class Form1
                                 ' index, 3-4 YAKSET1 (0..18), 5 YAKSET2 (0/1), 6-8 YAKSET3
                                 ' (0..300), 9 YAKSET4 (0/1), 10 YAKSET5 (0/1). A field outside its
                                 ' range leaves the previous value in place.
-                                num = Val(Mid(strx, 1, 2))
+                                KN1 = Val(Mid(strx, 1, 2))
                                 ' A row outside the arrays is skipped.
-                                If num < 0 Or num > UBound(YAKSET1) Then Exit Select
-                                Dim num2 As Integer = Val(Mid(strx, 3, 2))
-                                If (num2 >= 0) And (num2 <= 18) Then
-                                    YAKSET1(num) = num2
+                                If KN1 < 0 Or KN1 > UBound(YAKSET1) Then Exit Select
+                                Dim KN2 As Integer = Val(Mid(strx, 3, 2))
+                                If (KN2 >= 0) And (KN2 <= 18) Then
+                                    YAKSET1(KN1) = KN2
                                 End If
-                                num2 = Val(Mid(strx, 5, 1))
-                                If (num2 = 0) Or (num2 = 1) Then
-                                    YAKSET2(num) = num2
+                                KN2 = Val(Mid(strx, 5, 1))
+                                If (KN2 = 0) Or (KN2 = 1) Then
+                                    YAKSET2(KN1) = KN2
                                 End If
-                                num2 = Val(Mid(strx, 6, 3))
-                                If (num2 >= 0) And (num2 <= 300) Then
-                                    YAKSET3(num) = num2
+                                KN2 = Val(Mid(strx, 6, 3))
+                                If (KN2 >= 0) And (KN2 <= 300) Then
+                                    YAKSET3(KN1) = KN2
                                 End If
-                                num2 = Val(Mid(strx, 9, 1))
-                                If (num2 = 0) Or (num2 = 1) Then
-                                    YAKSET4(num) = num2
+                                KN2 = Val(Mid(strx, 9, 1))
+                                If (KN2 = 0) Or (KN2 = 1) Then
+                                    YAKSET4(KN1) = KN2
                                 End If
-                                num2 = Val(Mid(strx, 10, 1))
-                                If (num2 = 0) Or (num2 = 1) Then
-                                    YAKSET5(num) = num2
+                                KN2 = Val(Mid(strx, 10, 1))
+                                If (KN2 = 0) Or (KN2 = 1) Then
+                                    YAKSET5(KN1) = KN2
                                 End If
                             Case "H"
                                 '合成確率表示判定
@@ -269,20 +267,20 @@ Partial Public Class Form1
                 If LIMFLG = 1 Then Exit Do
             Loop
             FileClose(1)
-            Dim ptr As Integer
-            ptr = 1
+            Dim STPOS1, STPOS2 As Integer
+            STPOS1 = 1
             ' This finds the last backslash and keeps the path before it. For "C:\data\a.DKD", the
-            ' backslashes are at 3 and 8, so num ends at 9 and the result is Mid(…,1,7) =
+            ' backslashes are at 3 and 8, so STPOS2 ends at 9 and the result is Mid(…,1,7) =
             ' "C:\data". For "C:\a.DKD" the result is "C:".
             If InStr(OpenFileDialog1.FileName, "\") Then
-                num = InStr(OpenFileDialog1.FileName, "\") + 1
-                Do While ptr <> 0
-                    ptr = InStr(num, OpenFileDialog1.FileName, "\")
-                    If ptr = 0 Then
-                        RDIRECTORY = Mid(OpenFileDialog1.FileName, 1, num - 2)
+                STPOS2 = InStr(OpenFileDialog1.FileName, "\") + 1
+                Do While STPOS1 <> 0
+                    STPOS1 = InStr(STPOS2, OpenFileDialog1.FileName, "\")
+                    If STPOS1 = 0 Then
+                        RDIRECTORY = Mid(OpenFileDialog1.FileName, 1, STPOS2 - 2)
                         Exit Do
                     End If
-                    num = ptr + 1
+                    STPOS2 = STPOS1 + 1
                 Loop
             Else
                 RDIRECTORY = "C:\"
@@ -446,19 +444,18 @@ L1:
             End If
             PrintLine(1, "PH" & strx)
 
-            Dim num As Integer
-            For num = 1 To 17
+            Dim II As Integer
+            For II = 1 To 17
                 ' The reader takes these fields by position, so STR3 must produce widths
                 ' 2,2,1,3,1,1, giving 10 characters, or every later field shifts.
-                LAV1 = STR3(num, 2) & STR3(YAKSET1(num), 2) & STR3(YAKSET2(num), 1) & _
-                 STR3(YAKSET3(num), 3) & STR3(YAKSET4(num), 1) & STR3(YAKSET5(num), 1)
-                strx = LAV1
-                PrintLine(1, "PG" & strx)
+                LAV1 = STR3(II, 2) & STR3(YAKSET1(II), 2) & STR3(YAKSET2(II), 1) & _
+                 STR3(YAKSET3(II), 3) & STR3(YAKSET4(II), 1) & STR3(YAKSET5(II), 1)
+                PrintLine(1, "PG" & LAV1)
             Next
             ' Records are written one per line as single characters, in the order they were read
             ' or counted.
-            For num = 0 To DPOS - 1
-                OUTSTR = Chr(SKDATA(num))
+            For II = 0 To DPOS - 1
+                OUTSTR = Chr(SKDATA(II))
                 Try
                     PrintLine(1, OUTSTR)
                 Catch
@@ -468,17 +465,17 @@ L1:
             FileClose(1)
             'save filename
             RDFNAME = SaveFileDialog1.FileName
-            Dim ptr As Integer
-            ptr = 1
+            Dim STPOS1, STPOS2 As Integer
+            STPOS1 = 1
             If InStr(SaveFileDialog1.FileName, "\") Then
-                num = InStr(SaveFileDialog1.FileName, "\") + 1
-                Do While ptr <> 0
-                    ptr = InStr(num, SaveFileDialog1.FileName, "\")
-                    If ptr = 0 Then
-                        RDIRECTORY = Mid(SaveFileDialog1.FileName, 1, num - 2)
+                STPOS2 = InStr(SaveFileDialog1.FileName, "\") + 1
+                Do While STPOS1 <> 0
+                    STPOS1 = InStr(STPOS2, SaveFileDialog1.FileName, "\")
+                    If STPOS1 = 0 Then
+                        RDIRECTORY = Mid(SaveFileDialog1.FileName, 1, STPOS2 - 2)
                         Exit Do
                     End If
-                    num = ptr + 1
+                    STPOS2 = STPOS1 + 1
                 Loop
             Else
                 RDIRECTORY = "C:\"
@@ -528,15 +525,15 @@ L1:
         End If
         ' This scans from the end for the last ".", replacing the extension with ".CSV". For
         ' example, "C:\d\x.DKD" becomes "C:\d\x.CSV". A name with no dot is kept as it is.
-        Dim num As Integer
-        num = Len(SaveFileDialog1.FileName)
-        Do While num >= 1
-            If Mid(SaveFileDialog1.FileName, num, 1) = "." Then
-                SaveFileDialog1.FileName = Strings.Left(SaveFileDialog1.FileName, num - 1)
+        Dim STPOS2 As Integer
+        STPOS2 = Len(SaveFileDialog1.FileName)
+        Do While STPOS2 >= 1
+            If Mid(SaveFileDialog1.FileName, STPOS2, 1) = "." Then
+                SaveFileDialog1.FileName = Strings.Left(SaveFileDialog1.FileName, STPOS2 - 1)
                 SaveFileDialog1.FileName = SaveFileDialog1.FileName & ".CSV"
                 Exit Do
             End If
-            num = num - 1
+            STPOS2 = STPOS2 - 1
         Loop
 
         SaveFileDialog1.Title = "BONUS履歴データの保存"
@@ -582,17 +579,17 @@ L1:
                 End Try
             Next
             FileClose(1)
-            Dim ptr As Integer
-            ptr = 1
+            Dim STPOS1 As Integer
+            STPOS1 = 1
             If InStr(SaveFileDialog1.FileName, "\") Then
-                num = InStr(SaveFileDialog1.FileName, "\") + 1
-                Do While ptr <> 0
-                    ptr = InStr(num, SaveFileDialog1.FileName, "\")
-                    If ptr = 0 Then
-                        RDIRECTORY = Mid(SaveFileDialog1.FileName, 1, num - 2)
+                STPOS2 = InStr(SaveFileDialog1.FileName, "\") + 1
+                Do While STPOS1 <> 0
+                    STPOS1 = InStr(STPOS2, SaveFileDialog1.FileName, "\")
+                    If STPOS1 = 0 Then
+                        RDIRECTORY = Mid(SaveFileDialog1.FileName, 1, STPOS2 - 2)
                         Exit Do
                     End If
-                    num = ptr + 1
+                    STPOS2 = STPOS1 + 1
                 Loop
             Else
                 RDIRECTORY = "C:\"

@@ -117,8 +117,8 @@ Partial Public Class Form1
 
         'PRINT以外でのnoteサイズコピーの場合は一時的にスケーリングを１にする。
         Dim res As DialogResult
-        Dim OLDMKT2 As Integer
-        OLDMKT2 = SLSCALEQ
+        Dim OLDSLSCALEQ As Integer
+        OLDSLSCALEQ = SLSCALEQ
         ' SLSCALEQ is remembered before this, so the restore below only runs when it was actually
         ' changed here.
         If SLSCALEX <> 1 Or SLSCALEY <> 1 Then
@@ -134,8 +134,8 @@ Partial Public Class Form1
         End If
 
         ' The restore runs whether or not the print dialog was confirmed.
-        If OLDMKT2 <> SLSCALEQ Then
-            SLSCALEQ = OLDMKT2
+        If OLDSLSCALEQ <> SLSCALEQ Then
+            SLSCALEQ = OLDSLSCALEQ
             SLSET()
         End If
 

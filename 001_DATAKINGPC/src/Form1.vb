@@ -272,13 +272,13 @@ Partial Public Class Form1
         GMXYCAL()
         GMXCL = GMXCL - Len(MSG1) * 2
         GMXCL = GMXCL - 30
-        Dim Handle As IntPtr
+        Dim hInst As IntPtr
         Dim hThreadID As Integer
-        Handle = GetWindowLong(Me.Handle, -6)   ' GWL_HINSTANCE = (-6)
+        hInst = GetWindowLong(Me.Handle, -6)   ' GWL_HINSTANCE = (-6)
         hThreadID = GetCurrentThreadId()
         ' Hook type 5 is WH_CBT. It is installed for this thread only, so windows of other threads
         ' are not moved.
-        intHookProcHandle = SetWindowsHookEx(5, AddressOf CBTProc, Handle, hThreadID)
+        intHookProcHandle = SetWindowsHookEx(5, AddressOf CBTProc, hInst, hThreadID)
         If intHookProcHandle Then
             RES = MsgBox(MSG1, MsgBoxStyle.Information, MSGT)
         End If
@@ -290,11 +290,11 @@ Partial Public Class Form1
     Private Sub MSGDSP2(ByVal MSG1, ByVal MSGT)
         GMXYCAL()
         GMXCL = GMXCL - Len(MSG1) * 2
-        Dim Handle As IntPtr
+        Dim hInst As IntPtr
         Dim hThreadID As Integer
-        Handle = GetWindowLong(Me.Handle, -6)   ' GWL_HINSTANCE = (-6)
+        hInst = GetWindowLong(Me.Handle, -6)   ' GWL_HINSTANCE = (-6)
         hThreadID = GetCurrentThreadId()
-        intHookProcHandle = SetWindowsHookEx(5, AddressOf CBTProc, Handle, hThreadID)
+        intHookProcHandle = SetWindowsHookEx(5, AddressOf CBTProc, hInst, hThreadID)
         If intHookProcHandle Then
             RES = MsgBox(MSG1, MsgBoxStyle.OKCancel, MSGT)
         End If
