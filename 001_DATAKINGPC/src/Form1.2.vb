@@ -42,10 +42,10 @@ Partial Public Class Form1
 		' KIDOSU picks the key set for this instance. Instance 0 uses unsuffixed SETC keys, the
 		' others use suffixes 2 to 4. Any other value saves nothing.
 		If KIDOSU = 0 Then
-			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT1", Me.Left())
-			SaveSetting("DTKING", "WINDOWPOSITION", "TOP1", Me.Top())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX1", Me.Width())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY1", Me.Height())
+			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT1", Me.Left)
+			SaveSetting("DTKING", "WINDOWPOSITION", "TOP1", Me.Top)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX1", Me.Width)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY1", Me.Height)
 			SaveSetting("DTKING", "COMM", "SYSCOM1", SYSCOM)
 			SaveSetting("DTKING", "FILE", "DIRECTORY1", RDIRECTORY)
 
@@ -56,10 +56,10 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "PNMODES", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE", MKSIZE)
 		ElseIf KIDOSU = 1 Then
-			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT2", Me.Left())
-			SaveSetting("DTKING", "WINDOWPOSITION", "TOP2", Me.Top())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX2", Me.Width())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY2", Me.Height())
+			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT2", Me.Left)
+			SaveSetting("DTKING", "WINDOWPOSITION", "TOP2", Me.Top)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX2", Me.Width)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY2", Me.Height)
 			SaveSetting("DTKING", "COMM", "SYSCOM2", SYSCOM)
 			SaveSetting("DTKING", "FILE", "DIRECTORY2", RDIRECTORY)
 
@@ -70,10 +70,10 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "PNMODES2", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE2", MKSIZE)
 		ElseIf KIDOSU = 2 Then
-			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT3", Me.Left())
-			SaveSetting("DTKING", "WINDOWPOSITION", "TOP3", Me.Top())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX3", Me.Width())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY3", Me.Height())
+			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT3", Me.Left)
+			SaveSetting("DTKING", "WINDOWPOSITION", "TOP3", Me.Top)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX3", Me.Width)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY3", Me.Height)
 			SaveSetting("DTKING", "COMM", "SYSCOM3", SYSCOM)
 			SaveSetting("DTKING", "FILE", "DIRECTORY3", RDIRECTORY)
 
@@ -84,10 +84,10 @@ Partial Public Class Form1
 			SaveSetting("DTKING", "SETC", "PNMODES3", PNMODES)
 			SaveSetting("DTKING", "SETC", "MKSIZE3", MKSIZE)
 		ElseIf KIDOSU = 3 Then
-			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT4", Me.Left())
-			SaveSetting("DTKING", "WINDOWPOSITION", "TOP4", Me.Top())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX4", Me.Width())
-			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY4", Me.Height())
+			SaveSetting("DTKING", "WINDOWPOSITION", "LEFT4", Me.Left)
+			SaveSetting("DTKING", "WINDOWPOSITION", "TOP4", Me.Top)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEX4", Me.Width)
+			SaveSetting("DTKING", "WINDOWPOSITION", "FSIZEY4", Me.Height)
 			SaveSetting("DTKING", "COMM", "SYSCOM4", SYSCOM)
 			SaveSetting("DTKING", "FILE", "DIRECTORY4", RDIRECTORY)
 

@@ -292,9 +292,7 @@ Partial Public Class Form1
                     ST1 = ST1 + STR2(HACOUNT, 3)
                     ListView1.Items(0).SubItems(2).Text = ST1
                     ListView1.Items(0).ForeColor = Color.Yellow
-                    Dim KIN As Integer
-                    KIN = OUTCOUNT - INCOUNT - HINOUT
-                    ListView1.Items(0).SubItems(3).Text = KIN
+                    ListView1.Items(0).SubItems(3).Text = OUTCOUNT - INCOUNT - HINOUT
                     ' Resetting RENCSU makes the next MD 1 or 2 bonus count as a new start in
                     ' HACOUNT.
                     RENCSU = 0

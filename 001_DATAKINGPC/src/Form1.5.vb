@@ -187,14 +187,12 @@ Partial Public Class Form1
         SCCALC()
         DISPGALL()
 
-        '2f-003d-------
         If F2OPEN = 1 Then
             ' FM2 is refreshed only while it is open.
             FM2.F2PDISPALL()
             FM2.F2CDISPALL()
             FM2.YAKSWDISPALL()
         End If
-        '---------------
     End Sub
     Public Sub CYCLEAR()
         For KS% = 0 To 30

@@ -50,7 +50,6 @@ Partial Public Class Form1
         Dim X2 As Integer
         Dim Y2 As Integer
         Dim H As Integer
-        Dim S As Integer
 
         myPen1 = New Pen(Color.Black, 1)
         myPen2 = New Pen(Color.Black, 2)
@@ -134,13 +133,12 @@ Partial Public Class Form1
 
         ' Bars start at x=51, just inside the frame's left edge at x=50.
         H = 51   ''回転数のスタート
-        S = A
 
         ' For 1-180 bars, each bar is 2X+L wide with a gap of X. For 181-270 bars each is 2 wide,
         ' and for 271-540 each is 1 wide, with no gaps. Above 540, drawing starts at index A-540,
         ' so only the newest 540 spans are shown. Example: A=180 gives X=1 and L=0, so each bar
         ' takes 3 units and all of them fill exactly 540.
-        Select Case S
+        Select Case A
             Case 1 To 180
                 I = 0
                 Y2 = X

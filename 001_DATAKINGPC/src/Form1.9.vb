@@ -498,9 +498,7 @@ Partial Public Class Form1
             Refresh()
 
 
-            Dim MMM As String
-            MMM = WSTR & "を開けませんでした。(キャンセルで中断終了)　　"
-            MSGDSP2(MMM, "通信エラー")
+            MSGDSP2(WSTR & "を開けませんでした。(キャンセルで中断終了)　　", "通信エラー")
 
             Beep()
             MenuItem1.Enabled = False
@@ -648,8 +646,6 @@ Partial Public Class Form1
             mblnPortOpen = False
 
         End Try
-
-        RSER = RSER
 
     End Sub
 

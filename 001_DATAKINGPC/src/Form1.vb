@@ -253,11 +253,7 @@ Partial Public Class Form1
     Private Function CBTProc(ByVal nCode As Integer, ByVal wParam As IntPtr, ByVal lParam As Integer) As Integer
         On Error Resume Next
         If nCode = 5 Then
-            Dim xcl As Integer
-            Dim ycl As Integer
-            xcl = GMXCL
-            ycl = GMYCL
-            SetWindowPos(wParam, IntPtr.Zero, xcl, ycl, 0, 0, SWP_NOACTIVATE Or &H1 Or &H4)
+            SetWindowPos(wParam, IntPtr.Zero, GMXCL, GMYCL, 0, 0, SWP_NOACTIVATE Or &H1 Or &H4)
             UnhookWindowsHookEx(intHookProcHandle)
         End If
         CBTProc = 0
