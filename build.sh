@@ -6,7 +6,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/Tests.vbproj -nologo -v q
-out=001_DATAKINGPC/src/bin/Debug/net48
+out=DATAKINGPC/src/bin/Debug/net48
 for lib in user32 kernel32 winmm; do
   gcc -shared -fPIC -o "$out/lib$lib.so" stubs/winapi.c
   cp "$out/lib$lib.so" tests/bin/Debug/net48/

@@ -9,5 +9,5 @@ codes=$(realpath "${1:-$repo/stubs/codes.txt}")
 socat pty,link=COM1,raw,echo=0 "EXEC:$repo/stubs/device $codes" &
 trap 'kill $!' EXIT
 while [ ! -e COM1 ]; do sleep 0.1; done
-out=$repo/001_DATAKINGPC/src/bin/Debug/net48
+out=$repo/DATAKINGPC/src/bin/Debug/net48
 "$out/DATAKINGPC" "$out/DATAKINGPC.exe"

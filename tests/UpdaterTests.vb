@@ -9,7 +9,7 @@ Public Class UpdaterTests
     Const INST As String = "C:\Program Files\ELROVIA\DATAKING-PC\"
 
     Shared Function Same(ByVal written As String, ByVal original As String) As Boolean
-        Dim src = Path.Combine(Environment.GetEnvironmentVariable("DK_REPO"), "001_DATAKINGPC/src", original)
+        Dim src = Path.Combine(Environment.GetEnvironmentVariable("DK_REPO"), "DATAKINGPC/src", original)
         Return File.ReadAllBytes(INST & written).SequenceEqual(File.ReadAllBytes(src))
     End Function
 
