@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports DATAKINGPC
 
 ''' <summary>
-''' Issue 6: what Form1 does over the serial line, through its own handlers, with the device
+''' What Form1 does over the serial line, through its own handlers, with the device
 ''' stand-in behind COM1 (or, for "nothing answers", a plain empty file named COM1).
 ''' </summary>
 Public Class SerialTests
@@ -95,7 +95,7 @@ Public Class SerialTests
         ' The run is recorded between the "S" of the start and the "E" of the stop.
         Dim sk As Byte() = Peek(f, "SKDATA")
         Check.Equal(session, Text.Encoding.ASCII.GetString(sk, 0, Peek(f, "DPOS")))
-        ' Issue 4: the session reopened (replayed from SKDATA) shows what the live count showed.
+        ' The session reopened (replayed from SKDATA) shows what the live count showed.
         Dim live = Shows(f)
         f.DTINIT2()
         Check.Equal(live, Shows(f))

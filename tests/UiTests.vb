@@ -34,7 +34,7 @@ Public Class UiTests
     End Sub
 
     ''' <summary>
-    ''' Issue 9: copies started with start.sh, each from its own directory, see each other; the
+    ''' Copies started with start.sh, each from its own directory, see each other; the
     ''' second one is titled "(2)".
     ''' </summary>
     Public Sub SecondCopyStartedWithStartShIsTitledTwo()

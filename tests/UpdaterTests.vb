@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Issue 2: DKUP11 writes the help file, the alarm sound and the DATAKINGPC.exe built with it
+''' DKUP11 writes the help file, the alarm sound and the DATAKINGPC.exe built with it
 ''' into the installation it finds (here "C:\..." is a file name with backslashes in the working
 ''' directory).
 ''' </summary>
